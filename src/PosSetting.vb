@@ -37,7 +37,7 @@ Public Class PosSetting
         If CheckDataSource(m_PathFile) Then
             Dim frmUC As New frmPosSetting
             With frmUC
-                .FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+                .FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
                 ' The form is handed this same DataSet instance, not a copy.
                 .SettingDataSet = m_dtSet
                 .FilePath = m_PathFile
@@ -53,7 +53,7 @@ Public Class PosSetting
         If CheckDataSource(m_PathFile) Then
             Dim frmUC As New frmPosSetting
             With frmUC
-                .FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+                .FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
                 .SettingDataSet = m_dtSet
                 .FilePath = m_PathFile
                 .ControlBox = True
@@ -64,7 +64,7 @@ Public Class PosSetting
         Else
             ' None stands for a file that could not be read or created, which callers can tell
             ' apart from the form's own OK or Cancel result.
-            Return Windows.Forms.DialogResult.None
+            Return System.Windows.Forms.DialogResult.None
         End If
     End Function
     'Cách triển khai Dispose dùng cho Visual Basic 

@@ -14,7 +14,7 @@ Public Module PosUtilities
     Private rgbKEY() As Byte = System.Text.Encoding.Unicode.GetBytes("PLACEHOLDER_KEY!")
     Private rgbIV() As Byte = Convert.FromBase64String("AAAAAAAAAAAAAAAAAAAAAA==")
 #Region "Print Function not support UAC different user Admin-User"
-    Private m_prn1 As System.Drawing.Printing.PrintDocument
+    Private WithEvents m_prn1 As New System.Drawing.Printing.PrintDocument
     Private m_styFontStyle As System.Drawing.FontStyle
     Private m_draFormat As System.Drawing.StringFormat
     Private m_strDocName, m_strFontName As String
@@ -98,7 +98,7 @@ Public Module PosUtilities
     ''' <param name="sender">Object</param>
     ''' <param name="e">New System.Drawing.Printing.PrintPageEventArgs</param>
     ''' <remarks></remarks>
-    Private Sub PrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles m_prn1.PrintPage
         e.Graphics.DrawString(m_strMessage, New System.Drawing.Font(m_strFontName, m_intFontSize, m_styFontStyle), New System.Drawing.SolidBrush(System.Drawing.Color.Black), m_intLeftMargin, m_intTopMargin)
         m_strMessage = Nothing
     End Sub
@@ -356,6 +356,7 @@ Public Module PosUtilities
     ''' <remarks></remarks>
     Public Sub [SetRegSetting](ByVal PublisherName As String, ByVal ProductName As String, ByVal Version As String, ByVal KeyName As String, ByVal Value() As Byte)
         Dim keyMain As String = String.Format("Software\{0}\{1}\{2}", PublisherName, ProductName, Version)
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\" & keyMain, KeyName, Value, Microsoft.Win32.RegistryValueKind.Binary)
     End Sub
 #End Region
 #Region "Read Hardware and Software Information Function"

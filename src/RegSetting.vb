@@ -56,7 +56,7 @@ Public Class RegSetting
             Return
         End If
         Using frm As New frmRegSetting(ListOfRegisterEntry, m_strRegKey, m_showSkinCombo)
-            frm.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+            frm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
             frm.ControlBox = True
             frm.MinimizeBox = False
             frm.MaximizeBox = False
@@ -76,7 +76,7 @@ Public Class RegSetting
             Return DialogResult.None
         End If
         Dim frm As New frmRegSetting(ListOfRegisterEntry, m_strRegKey, m_showSkinCombo)
-        frm.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
+        frm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
         frm.ControlBox = True
         frm.MinimizeBox = False
         frm.MaximizeBox = False

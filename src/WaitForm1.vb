@@ -31,7 +31,7 @@ Friend Class WaitForm1
     Private MoveForm_MousePosition As Point
     Public Sub MoveForm_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown, progressPanel1.MouseDown, tableLayoutPanel1.MouseDown
         ' Only the left button starts a drag, and only its release ends one.
-        If e.Button = Windows.Forms.MouseButtons.Left Then
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
             MoveForm = True
             MoveForm_MousePosition = e.Location
         End If
@@ -45,7 +45,7 @@ Friend Class WaitForm1
         End If
     End Sub
     Public Sub MoveForm_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp, progressPanel1.MouseUp, tableLayoutPanel1.MouseUp
-        If e.Button = Windows.Forms.MouseButtons.Left Then
+        If e.Button = System.Windows.Forms.MouseButtons.Left Then
             MoveForm = False
         End If
     End Sub

@@ -35,7 +35,7 @@ Public Class Winsock
     Public Sub StartListen(ByVal port As Int32)
         serverPort = port
         Try
-            serverSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, Net.ProtocolType.Tcp)
+            serverSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
             serverSocket.Bind(New IPEndPoint(IPAddress.Any, serverPort))
             serverSocket.Listen(1)
             serverSocket.BeginAccept(New AsyncCallback(AddressOf OnClientConnect), Nothing)

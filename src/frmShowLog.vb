@@ -170,7 +170,7 @@ Friend Class frmShowLog
 
     Private Sub mnuExportExcel_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles mnuExportExcel.ItemClick
         SaveFileDialog1.Filter = "Excel files (*.xls)|*.xls"
-        If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Cursor = Cursors.WaitCursor
             GridControl1.ExportToXls(SaveFileDialog1.FileName)
             Cursor = Cursors.Default
@@ -179,7 +179,7 @@ Friend Class frmShowLog
 
     Private Sub mnuExportHTML_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles mnuExportHTML.ItemClick
         SaveFileDialog1.Filter = "HTML files (*.htm)|*.htm"
-        If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Cursor = Cursors.WaitCursor
             GridControl1.ExportToHtml(SaveFileDialog1.FileName)
             Cursor = Cursors.Default
@@ -188,7 +188,7 @@ Friend Class frmShowLog
 
     Private Sub mnuExportPDF_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles mnuExportPDF.ItemClick
         SaveFileDialog1.Filter = "PDF files (*.pdf)|*.pdf"
-        If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Cursor = Cursors.WaitCursor
             GridControl1.ExportToPdf(SaveFileDialog1.FileName)
             Cursor = Cursors.Default
@@ -197,7 +197,7 @@ Friend Class frmShowLog
 
     Private Sub mnuExportText_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles mnuExportText.ItemClick
         SaveFileDialog1.Filter = "Text files (*.txt)|*.txt"
-        If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
             Cursor = Cursors.WaitCursor
             GridControl1.ExportToText(SaveFileDialog1.FileName)
             Cursor = Cursors.Default
@@ -221,8 +221,8 @@ Friend Class frmShowLog
     Private Sub btnDelete_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnDelete.ItemClick
 
         If CheckedListBox1.CheckedItems.Count > 0 Then
-            If MessageBox.Show("Do you want to delete select(s) log ?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, _
-                           MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Yes Then
+            If System.Windows.Forms.MessageBox.Show("Do you want to delete select(s) log ?", "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, _
+                           MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
 
 
                 ' Items are not removed during the loop, so index i stays valid. A failed delete
