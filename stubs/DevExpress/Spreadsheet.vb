@@ -1,27 +1,66 @@
-' Stand-in for DevExpress.Spreadsheet and DevExpress.XtraPrinting (DevExpress document and export
-' libraries). Not finished: the export issue makes them read and write real files.
+' Stand-in for DevExpress.Spreadsheet (DevExpress spreadsheet document library): a Workbook reads
+' .xlsx and .xls files through NPOI, and each cell gives its text as Excel shows it.
+Imports NPOI.SS.UserModel
+
 Namespace DevExpress.Spreadsheet
     Public Class Workbook
         Implements IDisposable
+        Private m_Book As IWorkbook
         Public Property Path As String = ""
         Public ReadOnly Property Worksheets As New List(Of Worksheet)
+
         Public Sub LoadDocument(fileName As String)
-            Throw New NotImplementedException()
+            Dispose()
+            Worksheets.Clear()
+            Using stream As New IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
+                m_Book = WorkbookFactory.Create(stream)
+            End Using
+            Dim formatter As New DataFormatter()
+            Dim evaluator = m_Book.GetCreationHelper().CreateFormulaEvaluator()
+            For i = 0 To m_Book.NumberOfSheets - 1
+                Worksheets.Add(New Worksheet(m_Book.GetSheetAt(i), i, formatter, evaluator))
+            Next
+            Path = fileName
         End Sub
+
         Public Sub Dispose() Implements IDisposable.Dispose
+            If m_Book IsNot Nothing Then m_Book.Close()
+            m_Book = Nothing
         End Sub
     End Class
 
     Public Class Worksheet
+        Private ReadOnly m_Sheet As ISheet
+        Private ReadOnly m_Formatter As DataFormatter
+        Private ReadOnly m_Evaluator As IFormulaEvaluator
         Public Property Name As String
         Public Property Index As Integer
+
+        Friend Sub New(sheet As ISheet, index As Integer, formatter As DataFormatter, evaluator As IFormulaEvaluator)
+            m_Sheet = sheet
+            Name = sheet.SheetName
+            Me.Index = index
+            m_Formatter = formatter
+            m_Evaluator = evaluator
+        End Sub
+
+        ''' <summary>The cell at a zero-based row and column; a cell never written shows "".</summary>
         Default Public ReadOnly Property Cells(row As Integer, column As Integer) As Cell
             Get
-                Throw New NotImplementedException()
+                Dim r = m_Sheet.GetRow(row)
+                Dim c = If(r Is Nothing, Nothing, r.GetCell(column))
+                Return New Cell With {.DisplayText = If(c Is Nothing, "", m_Formatter.FormatCellValue(c, m_Evaluator))}
             End Get
         End Property
+
+        ''' <summary>From the first to the last row and column holding a cell; 0 by 0 for an empty sheet.</summary>
         Public Function GetUsedRange() As Range
-            Throw New NotImplementedException()
+            Dim rows = Enumerable.Range(m_Sheet.FirstRowNum, m_Sheet.LastRowNum - m_Sheet.FirstRowNum + 1).
+                Select(Function(i) m_Sheet.GetRow(i)).Where(Function(r) r IsNot Nothing AndAlso r.LastCellNum > 0).ToList()
+            If rows.Count = 0 Then Return New Range
+            Dim firstCol = rows.Min(Function(r) CInt(r.FirstCellNum))
+            Return New Range With {.RowCount = rows.Last.RowNum - rows.First.RowNum + 1,
+                .ColumnCount = rows.Max(Function(r) CInt(r.LastCellNum)) - firstCol}
         End Function
     End Class
 
@@ -38,33 +77,5 @@ End Namespace
 Namespace DevExpress.XtraPrinting
     Public Class XlsxExportOptions
         Public Property SheetName As String
-    End Class
-End Namespace
-
-Namespace DevExpress.XtraGrid
-    Partial Public Class GridControl
-        Public Sub ExportToXls(filePath As String)
-            Throw New NotImplementedException()
-        End Sub
-        Public Sub ExportToHtml(filePath As String)
-            Throw New NotImplementedException()
-        End Sub
-        Public Sub ExportToPdf(filePath As String)
-            Throw New NotImplementedException()
-        End Sub
-        Public Sub ExportToText(filePath As String)
-            Throw New NotImplementedException()
-        End Sub
-    End Class
-End Namespace
-
-Namespace DevExpress.XtraGrid.Views.Grid
-    Partial Public Class GridView
-        Public Sub ExportToXlsx(filePath As String, options As DevExpress.XtraPrinting.XlsxExportOptions)
-            Throw New NotImplementedException()
-        End Sub
-        Public Sub ExportToCsv(filePath As String)
-            Throw New NotImplementedException()
-        End Sub
     End Class
 End Namespace
