@@ -13,7 +13,8 @@ for _ in $(seq 1 30); do
     sleep 1
 done
 running || { echo "cupsd did not start" >&2; exit 1; }
-lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd   
+# lpadmin warns that printer drivers are deprecated: harmless.
+lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
 lpadmin -d PDF
 cupsenable PDF
 cupsaccept PDF
