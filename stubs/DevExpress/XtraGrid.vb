@@ -168,15 +168,6 @@ Namespace DevExpress.XtraGrid
     End Namespace
 
     Namespace Views.Grid
-        Public Class GridOptionsView
-            Public Property ShowGroupPanel As Boolean = True
-            Public Property ColumnAutoWidth As Boolean = True
-            Public Property ShowFilterPanelMode As Base.ShowFilterPanelMode
-            Public Property ShowAutoFilterRow As Boolean
-            Public Property AllowCellMerge As Boolean
-            Public Property ShowHorizontalLines As Boolean = True
-            Public Property ShowVerticalLines As Boolean = True
-        End Class
         Public Class GridOptionsPrint
             Public Property AutoWidth As Boolean = True
         End Class
@@ -196,7 +187,7 @@ Namespace DevExpress.XtraGrid
             Inherits Base.BaseView
             Private m_List As IList
             Public ReadOnly Property Columns As New Columns.GridColumnCollection
-            Public ReadOnly Property OptionsView As New GridOptionsView
+            Public ReadOnly Property OptionsView As New GridOptionsView(Me)
             Public ReadOnly Property OptionsPrint As New GridOptionsPrint
             Public ReadOnly Property OptionsBehavior As New GridOptionsBehavior
             Public ReadOnly Property OptionsSelection As New GridOptionsSelection
@@ -219,10 +210,12 @@ Namespace DevExpress.XtraGrid
                     AddHandler value.Grid.CellBeginEdit, AddressOf Grid_CellBeginEdit
                     AddHandler value.Grid.CellFormatting, AddressOf Grid_CellFormatting
                     AddHandler value.Grid.EditingControlShowing, AddressOf Grid_EditingControlShowing
+                    AttachViewOptions(value)
                 End Set
             End Property
 
             Friend Sub Bind(source As Object)
+                ResetFilterRow()
                 Columns.Clear()
                 Grid.Columns.Clear()
                 Grid.DataSource = Nothing
@@ -324,11 +317,6 @@ Namespace DevExpress.XtraGrid
                 If box Is Nothing Then Return
                 Dim textEdit = TryCast(column?.ColumnEdit, RepositoryItemTextEdit)
                 box.PasswordChar = If(textEdit Is Nothing, Nothing, textEdit.PasswordChar)
-            End Sub
-
-            Public Sub CollapseAllGroups()
-            End Sub
-            Public Sub ExpandAllGroups()
             End Sub
         End Class
     End Namespace
