@@ -534,7 +534,7 @@ Public Module PosUtilities
 
         Dim SumCode As Short = 0
         Dim arrayString() As String = MbSerialNumber.Split("-")
-        For i As Short = 0 To arrayString.Count - 2
+        For i As Short = 0 To arrayString.Count - 1
             Dim VlText As String = arrayString(i).ToString
             Dim Vl As Short = CInt(VlText.Substring(VlText.Length - 1, 1))
             SumCode += Vl

@@ -76,12 +76,11 @@ Public Class Winsock
         Dim theSockID As SocketPacket = asyn.AsyncState
         Try
             Dim iRx As Integer = theSockID.thisSocket.EndReceive(asyn)
-            ' The VB bound is the last index, so this holds iRx + 1 chars. For 10 bytes that is 11
-            ' chars, and any slot the decoder leaves unfilled stays Chr(0) in the string.
+            ' The VB bound is the last index, so this holds iRx + 1 chars; only the decoded ones are kept.
             Dim chars As Char() = New [Char](iRx) {}
             Dim d As Decoder = System.Text.Encoding.UTF8.GetDecoder()
             Dim charLen As Int32 = d.GetChars(theSockID.dataBuffer, 0, iRx, chars, 0)
-            strReceiveData = New [String](chars)
+            strReceiveData = New [String](chars, 0, charLen)
             strSenderIP = CType(theSockID.thisSocket.RemoteEndPoint, IPEndPoint).Address.ToString()
             wrkBackground.RunWorkerAsync()
             ' The listener is closed and bound again on the same port, so each accept serves
