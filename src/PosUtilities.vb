@@ -797,6 +797,8 @@ Public Module PosUtilities
             form.Refresh()
             Thread.Sleep(20)
         End While
+        ' The steps start from the smallest size the window allows, so the last one can overshoot.
+        form.Size = New Size(tWidth, tHeight)
     End Sub
     ''' <summary>
     ''' Open Form with Fade effect

@@ -1,0 +1,126 @@
+Imports Microsoft.Win32
+
+''' <summary>The library's dialogs, each answered from the test while it is open.</summary>
+Public Class DialogTests
+    ''' <summary>Answers the next shown form of that type: reads it with look, then clicks the named button.</summary>
+    Private Shared Sub Answer(typeName As String, button As String, Optional look As Action(Of Form) = Nothing)
+        WhenShown(typeName, Sub(f)
+                                If look IsNot Nothing Then look(f)
+                                Field(Of Button)(f, button).PerformClick()
+                            End Sub)
+    End Sub
+
+    Private Shared Function TempDir(name As String) As String
+        Dim dir = Path.Combine(Path.GetTempPath(), "PosDlg_" & name)
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+    <Fact>
+    Public Sub MessageBoxOverloadsGiveIconButtonsAndCaption()
+        ' ImageList1's placeholder images carry one coloured pixel (8, 8) each: Information, Error, Question, Warning.
+        Dim colours = {Color.Blue, Color.Red, Color.Lime, Color.Yellow}
+        Dim pixel As Color, caption As String = Nothing, text As String = Nothing
+        Dim look As Action(Of Form) = Sub(f)
+                                          pixel = CType(Field(Of PictureBox)(f, "PictureBox1").Image, Bitmap).GetPixel(8, 8)
+                                          caption = f.Text
+                                          text = Field(Of Control)(f, "lblText").Text
+                                      End Sub
+        Answer("MessageBox", "btnNo", look)
+        Assert.Equal(DialogResult.No, ShowMessageBox("Sure?", "Ask", IconInformation.Question, MessageButtons.YesNo))
+        Assert.Equal(colours(2).ToArgb(), pixel.ToArgb())
+        Assert.Equal("Ask", caption)
+        Assert.Equal("Sure?", text)
+
+        Answer("MessageBox", "btnOKcancel", look)
+        Assert.Equal(DialogResult.Cancel, ShowMessageBox("t", "c", IconInformation.Critical, MessageButtons.YesNoCancel, False, True))
+        Assert.Equal(colours(1).ToArgb(), pixel.ToArgb())
+
+        Answer("MessageBox", "btnYes")
+        Assert.Equal(DialogResult.Yes, ShowMessageBox("t", "c", IconInformation.Warning, MessageButtons.YesNoCancel))
+
+        Answer("MessageBox", "btnOKcancel", look)
+        Assert.Equal(DialogResult.OK, ShowMessageBox("t", "Warn", IconInformation.Warning))
+        Assert.Equal(colours(3).ToArgb(), pixel.ToArgb())
+
+        Answer("MessageBox", "btnOKcancel", look)
+        Assert.Equal(DialogResult.OK, ShowMessageBox("t", "Plain"))
+        Assert.Equal(colours(0).ToArgb(), pixel.ToArgb())
+        Assert.Equal("Plain", caption)
+
+        Answer("MessageBox", "btnOKcancel", look)
+        Assert.Equal(DialogResult.OK, ShowMessageBox("only text"))
+        Assert.Equal("PosUtilities", caption)
+    End Sub
+
+    Private Class InnerForm
+        Inherits Form
+    End Class
+
+    <Fact>
+    Public Sub BackdropReturnsTheWrappedFormsResult()
+        Using inner As New InnerForm
+            WhenShown("InnerForm", Sub(f) f.DialogResult = DialogResult.Retry)
+            Assert.Equal(DialogResult.Retry, ShowBGScreen(inner))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FormEffectsOpenMoveAndClose()
+        Dim f As New Form With {.StartPosition = FormStartPosition.Manual, .Location = New Point(200, 150), .Size = New Size(300, 200)}
+        OpenFormEffect(f)
+        Assert.True(f.Visible)
+        Assert.Equal(New Size(300, 200), f.Size)
+        MoveFormTo(f, 50, 60)
+        Assert.Equal(New Point(50, 60), f.Location)
+        Assert.Equal(1.0, f.Opacity)
+        CloseFormEffect(f)
+        Assert.True(f.IsDisposed)
+
+        f = New Form With {.Size = New Size(300, 200)}
+        OpenFormFade(f)
+        Assert.True(f.Visible)
+        Assert.Equal(1.0, f.Opacity)
+        Assert.Equal(New Size(300, 200), f.Size)
+        CloseFormFade(f)
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub PosSettingDialogEditsTheFile()
+        Dim file = Path.Combine(TempDir("pos"), "setting.xml")
+        Dim rows As New List(Of String), banner As Boolean
+        ' A missing file is created with the default row; Save and Close writes the grid's edit.
+        Answer("frmPosSetting", "btnSaveClose", Sub(f)
+                                                      Dim grid = Field(Of DataGridView)(f, "DataGridView1")
+                                                      rows.AddRange(grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                                                      banner = Field(Of Label)(f, "lblTextOnGlass").Visible
+                                                      grid.Rows(0).Cells(1).Value = "edited"
+                                                  End Sub)
+        Using setting As New PosSetting(file)
+            Assert.Equal(DialogResult.OK, setting.ShowDialog())
+        End Using
+        Assert.Equal({"New name"}, rows)
+        Assert.Equal("edited", GetPosSetting("New name", file))
+        ' No glass here: the form shows its white banner instead.
+        Assert.False(SupportAero())
+        Assert.True(banner)
+
+        AddPosSetting("Port", "9100", "printer", file)
+        rows.Clear()
+        Answer("frmPosSetting", "btnCancel", Sub(f) rows.AddRange(Field(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value))))
+        Using setting As New PosSetting(file)
+            setting.Show()
+        End Using
+        Assert.Equal({"New name", "Port"}, rows)
+
+        IO.File.WriteAllText(file, "<NewDataSet><Setting>")
+        Dim warning As String = Nothing
+        Answer("MessageBox", "btnOKcancel", Sub(f) warning = Field(Of Control)(f, "lblText").Text)
+        Using setting As New PosSetting(file)
+            Assert.Equal(DialogResult.None, setting.ShowDialog())
+        End Using
+        Assert.StartsWith("Setting file is wrong format.", warning)
+    End Sub
+End Class
