@@ -151,6 +151,8 @@ Partial Friend Class frmZip
                 tmrClose.Enabled = True
 
             Case Method.Unzip
+                ' The Try starts before the count, so an unreadable archive also ends in "Extract Error.".
+                Try
                 Dim fileCount = 0
                 Using zip As New ZipFile(m_ZipFileName)
                     ' Clamped at zero so Maximum is never negative.
@@ -167,7 +169,6 @@ Partial Friend Class frmZip
 
                 bzip.CreateEmptyDirectories = True
                 bzip.Password = m_Password
-                Try
                     bzip.ExtractZip(m_ZipFileName, m_TargetDirectory, m_fileFilter)
                     m_Result = True
                     lblStatus.Text = "Extract Succeeded."

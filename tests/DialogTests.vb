@@ -123,4 +123,94 @@ Public Class DialogTests
         End Using
         Assert.StartsWith("Setting file is wrong format.", warning)
     End Sub
+
+    <Fact>
+    Public Sub RegSettingDialogListsAndSavesTheKey()
+        Const keyPath = "Software\PosDlgTest\Reg\1.0"
+        Registry.CurrentUser.DeleteSubKeyTree("Software\PosDlgTest", False)
+        Using key = Registry.CurrentUser.CreateSubKey(keyPath)
+            For Each pair In {"CreateDate=2024", "Mode=A", "Password=secret", "Hidden=h", "Skin=Blue"}
+                key.SetValue(pair.Split("="c)(0), pair.Split("="c)(1))
+            Next
+        End Using
+        Dim names1 As New List(Of String), names2 As New List(Of String), skins As New List(Of String)
+        Dim comboItems As String() = Nothing, masked As String = Nothing, picked As String = Nothing
+        Answer("frmRegSetting", "btnSaveClose", Sub(f)
+                                                      Dim grid1 = Field(Of DataGridView)(Field(Of Object)(f, "GridControl1"), "Grid")
+                                                      Dim grid2 = Field(Of DataGridView)(Field(Of Object)(f, "GridControl2"), "Grid")
+                                                      names1.AddRange(grid1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)))
+                                                      names2.AddRange(grid2.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)))
+                                                      ' Editing Mode's value opens the drop-down CreateCombo asked for.
+                                                      grid1.CurrentCell = grid1.Rows(0).Cells("Value")
+                                                      grid1.BeginEdit(True)
+                                                      Application.DoEvents()
+                                                      Dim combo = TryCast(grid1.Rows(0).Cells("Value"), DataGridViewComboBoxCell)
+                                                      If combo IsNot Nothing Then comboItems = combo.Items.Cast(Of String).ToArray()
+                                                      CType(grid1.EditingControl, ComboBox).SelectedItem = "B"
+                                                      grid1.EndEdit()
+                                                      masked = CStr(grid2.Rows(0).Cells("Value").FormattedValue)
+                                                      grid2.Rows(0).Cells("Value").Value = "newpass"
+                                                      Dim list = Field(Of ListBox)(f, "ListBoxControl1")
+                                                      skins.AddRange(list.Items.Cast(Of String))
+                                                      picked = CStr(list.SelectedItem)
+                                                      list.SelectedItem = "Black"
+                                                  End Sub)
+        Dim setting As New RegSetting("PosDlgTest", "Reg", "1.0", True) With {.ColumnsSecure = "Password", .ColumnsHide = "Hidden"}
+        setting.CreateCombo("Mode", {"A", "B"})
+        Assert.Equal(DialogResult.OK, setting.ShowDialog())
+        Assert.Equal({"Mode"}, names1)
+        Assert.Equal({"Password"}, names2)
+        Assert.Equal({"A", "B"}, comboItems)
+        Assert.Equal("******", masked)
+        Assert.Equal({"Default", "Blue", "Black", "Silver"}, skins)
+        Assert.Equal("Blue", picked)
+        Using key = Registry.CurrentUser.OpenSubKey(keyPath)
+            Assert.Equal("B", key.GetValue("Mode"))
+            Assert.Equal(RmEnCrypt("newpass"), key.GetValue("Password"))
+            Assert.Equal("Black", key.GetValue("Skin"))
+            Assert.Equal("h", key.GetValue("Hidden"))
+        End Using
+
+        Dim warning As String = Nothing
+        Answer("MessageBox", "btnOKcancel", Sub(f) warning = Field(Of Control)(f, "lblText").Text)
+        Assert.Equal(DialogResult.None, New RegSetting("PosDlgTest", "Missing", "1.0").ShowDialog())
+        Assert.StartsWith("Can't open register.", warning)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\PosDlgTest", False)
+    End Sub
+
+    ''' <summary>Reads the progress dialog as it closes itself: bar maximum and value, animation frame.</summary>
+    Private Shared Sub WatchZipDialog(seen As Integer())
+        WhenShown("frmZip", Sub(f) AddHandler f.FormClosing, Sub()
+                                                                 Dim bar = Field(Of ProgressBar)(f, "ProgressBar1")
+                                                                 seen(0) = bar.Maximum
+                                                                 seen(1) = bar.Value
+                                                                 seen(2) = Field(Of Short)(f, "intIcon")
+                                                             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ZipAndUnZipWithProgressDialog()
+        Dim dir = TempDir("zip")
+        Dim source = Directory.CreateDirectory(Path.Combine(dir, "src")).FullName
+        Directory.CreateDirectory(Path.Combine(source, "sub"))
+        For Each name In {"a.txt", "b.txt", "sub/c.txt"}
+            IO.File.WriteAllText(Path.Combine(source, name), name)
+        Next
+        Dim archive = Path.Combine(dir, "out.zip"), target = Path.Combine(dir, "dst")
+        Dim seen(2) As Integer
+        WatchZipDialog(seen)
+        Assert.True(Zip(archive, source, True, "", "", True))
+        Assert.True(IO.File.Exists(archive))
+        Assert.Equal({3, 3}, seen.Take(2))
+        Assert.True(seen(2) > 1)
+
+        WatchZipDialog(seen)
+        Assert.True(UnZip(archive, target, "", True))
+        Assert.Equal("sub/c.txt", IO.File.ReadAllText(Path.Combine(target, "sub", "c.txt")))
+        Assert.True(seen(1) > 0 AndAlso seen(1) = seen(0))
+
+        Dim bad = Path.Combine(dir, "bad.zip")
+        IO.File.WriteAllText(bad, "not a zip archive")
+        Assert.False(UnZip(bad, target, "", True))
+    End Sub
 End Class
