@@ -29,11 +29,16 @@ Namespace DWM
             Return NativeExtendFrame(hWnd, margins)
         End Function
 
+        ' Set once dwmapi.dll is found missing, so window messages do not each try to load it again.
+        Private Shared s_NoDwm As Boolean
+
         Public Shared Function DwmIsCompositionEnabled() As Boolean
             Dim enabled As Boolean = False
+            If s_NoDwm Then Return False
             Try
                 NativeIsCompositionEnabled(enabled)
             Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+                s_NoDwm = True
                 Return False
             End Try
             Return enabled
