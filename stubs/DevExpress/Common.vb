@@ -72,13 +72,12 @@ Namespace DevExpress.Skins
     ''' <summary>The skins a form can wear: each gives the form its back colour.</summary>
     Public Class SkinManager
         Public Shared ReadOnly Property [Default] As New SkinManager
-        Public Shared Property FormSkinsEnabled As Boolean
         Public ReadOnly Property Skins As New List(Of SkinContainer) From {
             New SkinContainer("Default", SystemColors.Control), New SkinContainer("Blue", Color.LightSteelBlue),
             New SkinContainer("Black", Color.DimGray), New SkinContainer("Silver", Color.Silver)}
 
+        ''' <summary>Skinned title bars: the forms here keep the window manager's, so there is nothing to switch.</summary>
         Public Shared Sub EnableFormSkins()
-            FormSkinsEnabled = True
         End Sub
     End Class
 End Namespace
