@@ -180,6 +180,7 @@ Public Module PosUtilities
             If Not My.Computer.FileSystem.FileExists(FilePath) Then
                 Try
                     CreatePosSetting(pathFileName)
+                    FilePath = pathFileName
                 Catch ex As Exception
                     ShowMessageBox("File " & pathFileName & " Not Found" & vbCrLf & "File " & FilePath & " Not Found", "Warning", PosUtilities.IconInformation.Critical, PosUtilities.MessageButtons.OK, True, False)
                     Exit Sub
@@ -188,7 +189,7 @@ Public Module PosUtilities
         End If
         Try
             Dim ds As New DataSet
-            ds.ReadXml(pathFileName)
+            ds.ReadXml(FilePath)
             Dim dt As DataTable = ds.Tables("Setting")
             Dim maxRow As Short = dt.Rows.Count
             dt.Rows.Add()
@@ -197,7 +198,7 @@ Public Module PosUtilities
             dt.Rows(maxRow)("Description") = description
             dt.AcceptChanges()
             ds.AcceptChanges()
-            ds.WriteXml(pathFileName)
+            ds.WriteXml(FilePath)
         Catch ex As System.Exception
             ShowMessageBox(ex.Message, "Warning", PosUtilities.IconInformation.Critical, PosUtilities.MessageButtons.OK, True, False)
         End Try
@@ -222,7 +223,7 @@ Public Module PosUtilities
         End If
         Try
             Dim ds As New DataSet
-            ds.ReadXml(pathFileName)
+            ds.ReadXml(FilePath)
             Dim dt As DataTable = ds.Tables("Setting")
             For i As Short = 0 To dt.Rows.Count - 1
                 If dt.Rows(i)("Name").ToString.ToLower = name Then
@@ -250,6 +251,7 @@ Public Module PosUtilities
             If Not My.Computer.FileSystem.FileExists(path) Then
                 Try
                     CreatePosSetting(pathFileName)
+                    path = pathFileName
                 Catch ex As Exception
                     ShowMessageBox("File " & pathFileName & " Not Found" & vbCrLf & "File " & path & " Not Found", "Warning", PosUtilities.IconInformation.Critical, PosUtilities.MessageButtons.OK, True, False)
                     Exit Sub
@@ -258,7 +260,7 @@ Public Module PosUtilities
         End If
         Try
             Dim ds As New DataSet
-            ds.ReadXml(pathFileName)
+            ds.ReadXml(path)
             Dim dt As DataTable = ds.Tables("Setting")
             For i As Short = 0 To dt.Rows.Count - 1
                 If dt.Rows(i)("Name").ToString.ToLower = name Then
@@ -266,7 +268,7 @@ Public Module PosUtilities
                     dt.Rows(i)("Description") = description
                     dt.AcceptChanges()
                     ds.AcceptChanges()
-                    ds.WriteXml(pathFileName)
+                    ds.WriteXml(path)
                     Exit Sub
                 End If
             Next
@@ -730,7 +732,7 @@ Public Module PosUtilities
     ''' <remarks>Coordinate of the form is the upper left corner of the form</remarks>
     Public Sub [MoveFormTo](ByVal form As Form, ByVal left As Single, ByVal top As Single)
         form.Opacity = 0.5
-        Dim dx As Single = Math.Abs(form.Left - left) / 5.0F
+        Dim dx As Single = Math.Max(1.0F, Math.Abs(form.Left - left) / 5.0F)
         Dim dy As Single = Math.Abs(form.Top - top) / 5.0F
 
         If form.Left > left Then
@@ -1408,6 +1410,7 @@ Public Module PosUtilities
         formatLen = Format(pAmount, "####.00")
         afterPoint = Mid(formatLen, Len(formatLen) - 1, 2)
         formatLen = Mid(formatLen, 1, Len(formatLen) - 3)
+        If formatLen = "" Then Return NumberToThaiText(CDbl(afterPoint)) & "สตางค์"
         beforePoint = NumberToThaiText(CDbl(formatLen))
         If CDbl(afterPoint) <> 0 Then
             fstring = NumberToThaiText(CDbl(afterPoint))
@@ -1605,8 +1608,9 @@ Public Module PosUtilities
         Dim response As WebResponse
         Try
             response = request.GetResponse()
-            Dim sr As New StreamReader(response.GetResponseStream())
-            Return sr.ReadToEnd()
+            Using sr As New StreamReader(response.GetResponseStream())
+                Return sr.ReadToEnd()
+            End Using
         Catch ex As System.Exception
             Return ""
         End Try

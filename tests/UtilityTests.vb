@@ -25,6 +25,26 @@ Public Class UtilityTests
     End Sub
 
     <Fact>
+    Public Sub PosSettingFileBesideTheProgramIsReadAndWritten()
+        Dim name = "pos-" & Guid.NewGuid().ToString("N") & ".xml"
+        Dim beside = AppDomain.CurrentDomain.BaseDirectory & name
+        Dim folder = Environment.CurrentDirectory
+        CreatePosSetting(beside)
+        Environment.CurrentDirectory = dir
+        Try
+            Assert.Equal("New value", GetPosSetting("New name", name))
+            SetPosSetting("New name", "set", "", name)
+            AddPosSetting("Port", "9100", "", name)
+            Assert.False(IO.File.Exists(Path.Combine(dir, name)))
+        Finally
+            Environment.CurrentDirectory = folder
+        End Try
+        Assert.Equal("set", GetPosSetting("New name", beside))
+        Assert.Equal("9100", GetPosSetting("Port", beside))
+        IO.File.Delete(beside)
+    End Sub
+
+    <Fact>
     Public Sub DateAndTimeTextIsPadded()
         Dim d As New Date(2024, 3, 7, 5, 4, 9)
         Assert.Equal("2024/03/07", StandardDate(d))
@@ -82,6 +102,7 @@ Public Class UtilityTests
         Assert.Equal("ยี่สิบเอ็ดบาทถ้วน", ThaiBaht(21))
         Assert.Equal("หนึ่งร้อยเอ็ดบาทห้าสิบสตางค์", ThaiBaht(101.5))
         Assert.Equal("ยี่สิบเอ็ดล้านสามแสนบาทถ้วน", ThaiBaht(21300000))
+        Assert.Equal("เจ็ดสิบห้าสตางค์", ThaiBaht(0.75))
     End Sub
 
     <Fact>
