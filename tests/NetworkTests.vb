@@ -65,9 +65,9 @@ Public Class NetworkTests
         Dim web As New HttpListener()
         web.Prefixes.Add($"http://127.0.0.1:{port}/")
         web.Start()
-        ' Answers the two requests with their method, path and body, then closes.
+        ' Answers the four requests with their method, path and body, then closes.
         Dim server = Threading.Tasks.Task.Run(Sub()
-                                                  For i = 1 To 2
+                                                  For i = 1 To 4
                                                       Dim ctx = web.GetContext()
                                                       Dim body = New StreamReader(ctx.Request.InputStream).ReadToEnd()
                                                       Dim answer = Text.Encoding.UTF8.GetBytes(ctx.Request.HttpMethod & " " & ctx.Request.Url.AbsolutePath & " " & body)
@@ -79,7 +79,10 @@ Public Class NetworkTests
                                               End Sub)
         Try
             Dim url = $"http://127.0.0.1:{port}/page"
-            Assert.Equal("POST /page <a>1</a>", GetWebResponse(url, "<a>1</a>"))
+            ' Each POST closes its response, so the host's two connections are free again.
+            For i = 1 To 3
+                Assert.Equal("POST /page <a>1</a>", GetWebResponse(url, "<a>1</a>"))
+            Next
             Assert.Equal("GET /page ", GetWebResponse(url))
             Assert.True(server.Wait(10000))
             Assert.Equal("", GetWebResponse($"http://127.0.0.1:{FreePort()}/"))
