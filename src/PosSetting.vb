@@ -8,6 +8,7 @@ Public Class PosSetting
     ''' already been shown, so callers just skip opening the window.
     ''' </summary>
     Private Function CheckDataSource(ByVal strPathFile As String) As Boolean
+        m_dtSet = New DataSet()
         If My.Computer.FileSystem.FileExists(strPathFile) = True Then
             Try
                 m_dtSet.ReadXml(strPathFile)
