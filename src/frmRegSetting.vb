@@ -144,11 +144,11 @@ Friend Class frmRegSetting
                 For Each itm In ListOfRegisterEntryOnlyPassword
                     If itm.Type = Microsoft.Win32.RegistryValueKind.String Then
                         Dim pass As String = itm.Value.ToString.Trim
-                        ' A value of at least three characters ending in "=" is taken as already
-                        ' encrypted and is left as stored. Any other value is encrypted with
-                        ' RmEnCrypt before it is written.
-                        If pass.Length >= 3 AndAlso pass.Substring(pass.Length - 1, 1) = "=" Then
-                            'pass is encrypt and pass can has symbol =
+                        ' A value that RmDeCrypt reads back is taken as already encrypted and is
+                        ' left as stored. Any other value is encrypted with RmEnCrypt before it is
+                        ' written.
+                        If RmDeCrypt(pass) IsNot Nothing Then
+                            'pass is encrypt
                         Else
                             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\" & m_strRegKey, itm.Name, RmEnCrypt(pass))
                         End If
