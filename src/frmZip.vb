@@ -132,6 +132,7 @@ Partial Friend Class frmZip
 
                 Dim fastZipEvent As New ICSharpCode.SharpZipLib.Zip.FastZipEvents
                 fastZipEvent.ProcessFile = AddressOf Me.ProcessFile
+                fastZipEvent.FileFailure = Sub(source, failure) Throw failure.Exception
                 Dim bzip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
 
                 bzip.CreateEmptyDirectories = True
@@ -165,6 +166,7 @@ Partial Friend Class frmZip
 
                 Dim fastZipEvent As New ICSharpCode.SharpZipLib.Zip.FastZipEvents
                 fastZipEvent.ProcessFile = AddressOf Me.ProcessFile
+                fastZipEvent.FileFailure = Sub(source, failure) Throw failure.Exception
                 Dim bzip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
 
                 bzip.CreateEmptyDirectories = True
