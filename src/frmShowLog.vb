@@ -87,7 +87,7 @@ Friend Class frmShowLog
                     AddEventLog(m_PathEventLog + "\" + LogFileName)
 
                 Catch ex As Exception
-                    Dim StrMsg As String = "Unrecognized event log file format ' " + m_PathEventLog & LogFileName & "' "
+                    Dim StrMsg As String = "Unrecognized event log file format ' " + m_PathEventLog + "\" + LogFileName & "' "
                     PosUtilities.ShowMessageBox(StrMsg, _
                                                 "Warning", IconInformation.Critical, MessageButtons.OK, True, False)
 

@@ -69,7 +69,7 @@ Public Class EventViewerTests
     End Sub
 
     <Fact>
-    Public Sub MissingFolderShowsTheWarning()
+    Public Sub MissingFolderAndUnreadableDayShowWarnings()
         Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
         Dim shown As New List(Of String)
         Dim answer As Action(Of Form) = Sub(m)
@@ -84,5 +84,20 @@ Public Class EventViewerTests
             log.ShowEventViewer(folder)
         End Using
         Assert.Equal({"Can't find event log folder.", "Can't find event log folder."}, shown)
+
+        ' A day file that is not a log names the file that was tried.
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(folder & "\20200103.pcr", "not a log")
+        WhenShown("frmShowLog", Sub(f)
+                                    Field(Of CheckedListBox)(f, "CheckedListBox1").SetItemChecked(0, True)
+                                    WhenShown("MessageBox", answer)
+                                    Field(Of Button)(f, "btnShow").PerformClick()
+                                    Field(Of Object)(f, "btnClose").PerformClick()
+                                End Sub)
+        Using log As New LogManager(folder)
+            log.ShowEventViewer(folder)
+        End Using
+        Directory.Delete(folder, True)
+        Assert.Equal("Unrecognized event log file format ' " & folder & "\20200103.pcr' ", shown(2))
     End Sub
 End Class
