@@ -74,6 +74,9 @@ Public Class DialogTests
         Assert.Equal(New Size(300, 200), f.Size)
         MoveFormTo(f, 50, 60)
         Assert.Equal(New Point(50, 60), f.Location)
+        ' Two pixels away: a fifth of the distance is less than a pixel.
+        MoveFormTo(f, 52, 20)
+        Assert.Equal(New Point(52, 20), f.Location)
         Assert.Equal(1.0, f.Opacity)
         CloseFormEffect(f)
         Assert.True(f.IsDisposed)
@@ -100,17 +103,16 @@ Public Class DialogTests
                                                   End Sub)
         Using setting As New PosSetting(file)
             Assert.Equal(DialogResult.OK, setting.ShowDialog())
-        End Using
-        Assert.Equal({"New name"}, rows)
-        Assert.Equal("edited", GetPosSetting("New name", file))
-        ' No glass here: the form shows its white banner instead.
-        Assert.False(SupportAero())
-        Assert.True(banner)
+            Assert.Equal({"New name"}, rows)
+            Assert.Equal("edited", GetPosSetting("New name", file))
+            ' No glass here: the form shows its white banner instead.
+            Assert.False(SupportAero())
+            Assert.True(banner)
 
-        AddPosSetting("Port", "9100", "printer", file)
-        rows.Clear()
-        Answer("frmPosSetting", "btnCancel", Sub(f) rows.AddRange(Field(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value))))
-        Using setting As New PosSetting(file)
+            ' Opened again, the same PosSetting lists the file's settings once each.
+            AddPosSetting("Port", "9100", "printer", file)
+            rows.Clear()
+            Answer("frmPosSetting", "btnCancel", Sub(f) rows.AddRange(Field(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CStr(r.Cells(0).Value))))
             setting.Show()
         End Using
         Assert.Equal({"New name", "Port"}, rows)
@@ -133,6 +135,9 @@ Public Class DialogTests
                 key.SetValue(pair.Split("="c)(0), pair.Split("="c)(1))
             Next
         End Using
+        ' 33 letters encrypt to 48 bytes, whose Base64 text has no "=".
+        Dim connection = "Server=pos;Database=sales;User=me"
+        SetRegSetting("PosDlgTest", "Reg", "1.0", "Connection", connection, True)
         Dim names1 As New List(Of String), names2 As New List(Of String), skins As New List(Of String)
         Dim comboItems As String() = Nothing, masked As String = Nothing, picked As String = Nothing
         Answer("frmRegSetting", "btnSaveClose", Sub(f)
@@ -148,18 +153,19 @@ Public Class DialogTests
                                                       If combo IsNot Nothing Then comboItems = combo.Items.Cast(Of String).ToArray()
                                                       CType(grid1.EditingControl, ComboBox).SelectedItem = "B"
                                                       grid1.EndEdit()
-                                                      masked = CStr(grid2.Rows(0).Cells("Value").FormattedValue)
-                                                      grid2.Rows(0).Cells("Value").Value = "newpass"
+                                                      Dim password = grid2.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "Password")
+                                                      masked = CStr(password.Cells("Value").FormattedValue)
+                                                      password.Cells("Value").Value = "newpass"
                                                       Dim list = Field(Of ListBox)(f, "ListBoxControl1")
                                                       skins.AddRange(list.Items.Cast(Of String))
                                                       picked = CStr(list.SelectedItem)
                                                       list.SelectedItem = "Black"
                                                   End Sub)
-        Dim setting As New RegSetting("PosDlgTest", "Reg", "1.0", True) With {.ColumnsSecure = "Password", .ColumnsHide = "Hidden"}
+        Dim setting As New RegSetting("PosDlgTest", "Reg", "1.0", True) With {.ColumnsSecure = "Password,Connection", .ColumnsHide = "Hidden"}
         setting.CreateCombo("Mode", {"A", "B"})
         Assert.Equal(DialogResult.OK, setting.ShowDialog())
         Assert.Equal({"Mode"}, names1)
-        Assert.Equal({"Password"}, names2)
+        Assert.Equal({"Connection", "Password"}, names2.OrderBy(Function(n) n))
         Assert.Equal({"A", "B"}, comboItems)
         Assert.Equal("******", masked)
         Assert.Equal({"Default", "Blue", "Black", "Silver"}, skins)
@@ -170,6 +176,7 @@ Public Class DialogTests
             Assert.Equal("Black", key.GetValue("Skin"))
             Assert.Equal("h", key.GetValue("Hidden"))
         End Using
+        Assert.Equal(connection, GetRegSetting("PosDlgTest", "Reg", "1.0", "Connection", True))
 
         Dim warning As String = Nothing
         Answer("MessageBox", "btnOKcancel", Sub(f) warning = Field(Of Control)(f, "lblText").Text)
@@ -199,18 +206,23 @@ Public Class DialogTests
         Dim archive = Path.Combine(dir, "out.zip"), target = Path.Combine(dir, "dst")
         Dim seen(2) As Integer
         WatchZipDialog(seen)
-        Assert.True(Zip(archive, source, True, "", "", True))
+        Assert.True(Zip(archive, source, True, "", "secret", True))
         Assert.True(IO.File.Exists(archive))
         Assert.Equal({3, 3}, seen.Take(2))
         Assert.True(seen(2) > 1)
 
+        Assert.False(UnZip(archive, Path.Combine(dir, "wrong"), "wrong", True))
         WatchZipDialog(seen)
-        Assert.True(UnZip(archive, target, "", True))
+        Assert.True(UnZip(archive, target, "secret", True))
         Assert.Equal("sub/c.txt", IO.File.ReadAllText(Path.Combine(target, "sub", "c.txt")))
         Assert.True(seen(1) > 0 AndAlso seen(1) = seen(0))
 
         Dim bad = Path.Combine(dir, "bad.zip")
         IO.File.WriteAllText(bad, "not a zip archive")
         Assert.False(UnZip(bad, target, "", True))
+        ' A file that can't be read fails the Zip.
+        Using locked = IO.File.Open(Path.Combine(source, "a.txt"), FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.False(Zip(Path.Combine(dir, "locked.zip"), source, True, "", "", True))
+        End Using
     End Sub
 End Class
