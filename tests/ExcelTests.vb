@@ -46,6 +46,9 @@ Public Class ExcelTests
 
         Assert.Equal({({"Item", "Rate"}), ({"Tea", "25%"})}, Cells(LoadDataTableFromExcel(file, False, "NoSuchSheet")))
         Assert.Null(LoadDataTableFromExcel(file, True, "Empty"))
+        Dim none = LoadDataTableFromExcel("", True)
+        Assert.Equal({0, 0}, {none.Columns.Count, none.Rows.Count})
+        Assert.Throws(Of FileNotFoundException)(Function() LoadDataTableFromExcel(file & ".missing", True))
     End Sub
 
     <Fact>

@@ -12,6 +12,7 @@ Namespace DevExpress.Spreadsheet
         Public Sub LoadDocument(fileName As String)
             Dispose()
             Worksheets.Clear()
+            If fileName = "" Then Return
             Using stream As New IO.FileStream(fileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
                 m_Book = WorkbookFactory.Create(stream)
             End Using
