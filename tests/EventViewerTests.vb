@@ -3,7 +3,7 @@ Public Class EventViewerTests
     Public Sub EventViewerListsShowsFiltersAndDeletesDays()
         Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
         Dim today = GetNowYYYYMMDD()
-        Dim days, rows, filtered, afterDelete As New List(Of String)
+        Dim days, rows, filtered, boxes, sales, afterDelete As New List(Of String)
         Dim borders As DataGridViewCellBorderStyle, filterRowShown, panelShown As Boolean
         Try
             Using log As New LogManager(folder)
@@ -38,6 +38,15 @@ Public Class EventViewerTests
                         Field(Of Object)(f, "btnShowCallMerg").PerformClick()
                         borders = Field(Of Object)(gv, "Grid").CellBorderStyle
 
+                        ' Both days shown (the grid is bound once per day): a box over each column, Description filters too.
+                        Field(Of Button)(f, "btnSelect").PerformClick()
+                        Field(Of Button)(f, "btnShow").PerformClick()
+                        boxes.AddRange(filterRow.Controls.Cast(Of TextBox)().Where(Function(b) b.Visible).Select(Function(b) CStr(b.Tag.FieldName)))
+                        filterRow.Controls.Cast(Of TextBox)().First(Function(b) b.Tag.FieldName = "Description").Text = "Sale"
+                        sales.AddRange(cells())
+                        Field(Of Button)(f, "btnSelect").PerformClick()
+                        list.SetItemChecked(list.Items.IndexOf("2020-01-02"), True)
+
                         ' Mono shows System.Windows.Forms.MessageBox as its managed MessageBoxForm.
                         WhenShown("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)
                         Field(Of Object)(f, "btnDelete").PerformClick()
@@ -56,6 +65,8 @@ Public Class EventViewerTests
             Assert.Equal({"Completed Sale 1 anna", "Warning Low paper ben"}, rows)
             Assert.Equal({"Warning Low paper ben"}, filtered)
             Assert.True(filterRowShown)
+            Assert.Equal({"Level", "Date", "Time", "Description", "Category", "User"}, boxes)
+            Assert.Equal({"Completed Sale 1 anna", "Completed Sale 1 anna"}, sales)
             Assert.True(panelShown)
             Assert.Equal(DataGridViewCellBorderStyle.Single, borders)
             Assert.Equal({isoToday}, afterDelete)

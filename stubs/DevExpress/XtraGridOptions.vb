@@ -104,7 +104,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
         ''' <summary>One filter box over each shown column.</summary>
         Private Sub LayoutFilterRow()
-            If m_FilterRow.Controls.Count = 0 Then
+            If m_FilterRow.Controls.Count <> Columns.Count Then
+                m_FilterRow.Controls.Clear()
                 For Each column In Columns
                     Dim box As New TextBox With {.Tag = column}
                     AddHandler box.TextChanged, AddressOf ApplyFilter
