@@ -80,6 +80,35 @@ Public Class EventViewerTests
     End Sub
 
     <Fact>
+    Public Sub EventViewerKeepsFixedWidthsWhenWidened()
+        Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
+        Dim widths As New Dictionary(Of String, Integer), needed = 0
+        Try
+            Using log As New LogManager(folder)
+                log.WriteLog(LogManager.LogLevel.Information, "Shift opened by manager", "Till", "anna")
+                WhenShown("frmShowLog",
+                    Sub(f)
+                        Try
+                            Field(Of CheckedListBox)(f, "CheckedListBox1").SetItemChecked(0, True)
+                            Field(Of Button)(f, "btnShow").PerformClick()
+                            f.Width += 100
+                            Dim grid = Field(Of DataGridView)(Field(Of Object)(f, "GridControl1"), "Grid")
+                            needed = TextRenderer.MeasureText("Shift opened by manager", grid.Font).Width
+                            For Each c As DataGridViewColumn In grid.Columns : widths(c.Name) = c.Width : Next
+                        Finally
+                            f.Close()
+                        End Try
+                    End Sub)
+                log.ShowEventViewer()
+            End Using
+            Assert.Equal({85, 65, 70}, {widths("Level"), widths("Date"), widths("Time")})
+            Assert.InRange(widths("Description"), needed, 1000)
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MissingFolderShowsTheWarning()
         Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
         Dim shown As New List(Of String)

@@ -73,6 +73,13 @@ Namespace DevExpress.XtraGrid
                 End Set
             End Property
             Public Property FixedWidth As Boolean
+                Get
+                    Return m_Column.GridColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
+                End Get
+                Set(value As Boolean)
+                    m_Column.GridColumn.AutoSizeMode = If(value, DataGridViewAutoSizeColumnMode.None, DataGridViewAutoSizeColumnMode.NotSet)
+                End Set
+            End Property
             Public Property AllowSize As Boolean
                 Get
                     Return m_Column.GridColumn.Resizable <> DataGridViewTriState.False
@@ -135,6 +142,7 @@ Namespace DevExpress.XtraGrid
                     Next
                 End If
                 GridColumn.Width = widest + 12
+                GridColumn.FillWeight = widest + 12
             End Sub
         End Class
 
