@@ -3,7 +3,7 @@ Public Class EventViewerTests
     Public Sub EventViewerListsShowsFiltersAndDeletesDays()
         Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
         Dim today = GetNowYYYYMMDD()
-        Dim days, rows, filtered, afterDelete As New List(Of String)
+        Dim days, rows, filtered, boxes, sales, afterDelete As New List(Of String)
         Dim borders As DataGridViewCellBorderStyle, filterRowShown, panelShown As Boolean
         Try
             Using log As New LogManager(folder)
@@ -38,6 +38,15 @@ Public Class EventViewerTests
                         Field(Of Object)(f, "btnShowCallMerg").PerformClick()
                         borders = Field(Of Object)(gv, "Grid").CellBorderStyle
 
+                        ' Both days shown (the grid is bound once per day): a box over each column, Description filters too.
+                        Field(Of Button)(f, "btnSelect").PerformClick()
+                        Field(Of Button)(f, "btnShow").PerformClick()
+                        boxes.AddRange(filterRow.Controls.Cast(Of TextBox)().Where(Function(b) b.Visible).Select(Function(b) CStr(b.Tag.FieldName)))
+                        filterRow.Controls.Cast(Of TextBox)().First(Function(b) b.Tag.FieldName = "Description").Text = "Sale"
+                        sales.AddRange(cells())
+                        Field(Of Button)(f, "btnSelect").PerformClick()
+                        list.SetItemChecked(list.Items.IndexOf("2020-01-02"), True)
+
                         ' Mono shows System.Windows.Forms.MessageBox as its managed MessageBoxForm.
                         WhenShown("MessageBoxForm", Sub(m) m.DialogResult = DialogResult.Yes)
                         Field(Of Object)(f, "btnDelete").PerformClick()
@@ -56,6 +65,8 @@ Public Class EventViewerTests
             Assert.Equal({"Completed Sale 1 anna", "Warning Low paper ben"}, rows)
             Assert.Equal({"Warning Low paper ben"}, filtered)
             Assert.True(filterRowShown)
+            Assert.Equal({"Level", "Date", "Time", "Description", "Category", "User"}, boxes)
+            Assert.Equal({"Completed Sale 1 anna", "Completed Sale 1 anna"}, sales)
             Assert.True(panelShown)
             Assert.Equal(DataGridViewCellBorderStyle.Single, borders)
             Assert.Equal({isoToday}, afterDelete)
@@ -63,6 +74,35 @@ Public Class EventViewerTests
             Using log As New LogManager(folder)
                 Assert.Equal("Delete log file 2020-01-02 completed.", log.GetEventLog(folder & "\" & today).Rows(2)("Description"))
             End Using
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EventViewerKeepsFixedWidthsWhenWidened()
+        Dim folder = Path.Combine(Path.GetTempPath(), "pu_viewer_" & Guid.NewGuid().ToString("N"))
+        Dim widths As New Dictionary(Of String, Integer), needed = 0
+        Try
+            Using log As New LogManager(folder)
+                log.WriteLog(LogManager.LogLevel.Information, "Shift opened by manager", "Till", "anna")
+                WhenShown("frmShowLog",
+                    Sub(f)
+                        Try
+                            Field(Of CheckedListBox)(f, "CheckedListBox1").SetItemChecked(0, True)
+                            Field(Of Button)(f, "btnShow").PerformClick()
+                            f.Width += 100
+                            Dim grid = Field(Of DataGridView)(Field(Of Object)(f, "GridControl1"), "Grid")
+                            needed = TextRenderer.MeasureText("Shift opened by manager", grid.Font).Width
+                            For Each c As DataGridViewColumn In grid.Columns : widths(c.Name) = c.Width : Next
+                        Finally
+                            f.Close()
+                        End Try
+                    End Sub)
+                log.ShowEventViewer()
+            End Using
+            Assert.Equal({85, 65, 70}, {widths("Level"), widths("Date"), widths("Time")})
+            Assert.InRange(widths("Description"), needed, 1000)
         Finally
             Directory.Delete(folder, True)
         End Try
