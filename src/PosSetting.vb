@@ -32,7 +32,6 @@ Public Class PosSetting
     End Function
     Public Sub New(ByVal pathFile As String)
         m_PathFile = pathFile
-        m_dtSet = New DataSet()
     End Sub
     Public Sub [Show]()
         If CheckDataSource(m_PathFile) Then
