@@ -45,7 +45,13 @@ Public Class Winsock
     End Sub
 
     Private Sub OnClientConnect(ByVal asyn As IAsyncResult)
-        Dim acceptedSocket As Socket = serverSocket.EndAccept(asyn)
+        Dim acceptedSocket As Socket
+        Try
+            acceptedSocket = serverSocket.EndAccept(asyn)
+        Catch ex As ObjectDisposedException
+            ' Dispose closed the listener while it waited.
+            Return
+        End Try
         WaitForData(acceptedSocket)
     End Sub
 
@@ -82,7 +88,13 @@ Public Class Winsock
             Dim charLen As Int32 = d.GetChars(theSockID.dataBuffer, 0, iRx, chars, 0)
             strReceiveData = New [String](chars, 0, charLen)
             strSenderIP = CType(theSockID.thisSocket.RemoteEndPoint, IPEndPoint).Address.ToString()
-            wrkBackground.RunWorkerAsync()
+            theSockID.thisSocket.Close()
+            ' Each message gets its own worker, which carries its sender and text to
+            ' RunWorkerCompleted. One shared worker may still be busy when the next message comes.
+            Dim worker As New System.ComponentModel.BackgroundWorker
+            AddHandler worker.DoWork, Sub(sender, e) e.Result = e.Argument
+            AddHandler worker.RunWorkerCompleted, AddressOf wrkBackground_RunWorkerCompleted
+            worker.RunWorkerAsync(New String() {strSenderIP, strReceiveData})
             ' The listener is closed and bound again on the same port, so each accept serves
             ' exactly one message.
             serverSocket.Close()
@@ -101,14 +113,15 @@ Public Class Winsock
         ' The pattern escapes the backslash, so it splits on the literal "_/\_" prefix separator.
         ' A message without the separator is passed on whole, and the sender address comes from
         ' the socket rather than the prefix.
-        Dim arrData As String() = Regex.Split(strReceiveData, "_/\\_")
+        Dim received As String() = e.Result
+        Dim arrData As String() = Regex.Split(received(1), "_/\\_")
         Dim message As String
         If arrData.Length > 1 Then
             message = arrData(1)
         Else
-            message = strReceiveData
+            message = received(1)
         End If
-        RaiseEvent ReceiveData(strSenderIP, message)
+        RaiseEvent ReceiveData(received(0), message)
     End Sub
 
 #Region "IDisposable Support"
@@ -118,6 +131,9 @@ Public Class Winsock
     Protected Overridable Sub Dispose(ByVal disposing As Boolean)
         If Not Me.disposedValue Then
             If disposing Then
+                ' Frees the port and ends the accept that waits on it.
+                If serverSocket IsNot Nothing Then serverSocket.Close()
+                clientSocket.Close()
             End If
         End If
         Me.disposedValue = True

@@ -28,6 +28,18 @@ Public Class NetworkTests
         sender.SendData("127.0.0.1", port, "second")
         Assert.True(got.TryTake(item, 10000))
         Assert.Equal("127.0.0.1|second", item)
+        ' The listener closes each connection once its message is read.
+        Using raw As New TcpClient("127.0.0.1", port)
+            raw.GetStream().Write({65}, 0, 1)
+            raw.ReceiveTimeout = 10000
+            Assert.Equal(0, raw.GetStream().Read(New Byte(0) {}, 0, 1))
+        End Using
+        Assert.True(got.TryTake(item, 10000))
+        ' Dispose frees the port.
+        listener.Dispose()
+        Dim again As New TcpListener(IPAddress.Any, port)
+        again.Start()
+        again.Stop()
     End Sub
 
     <Fact>
