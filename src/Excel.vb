@@ -27,6 +27,9 @@ Public Module Excel
                     Dim colCount As Integer = 0
                     rwCount = wb.Worksheets(sheetToUse).GetUsedRange.RowCount
                     colCount = wb.Worksheets(sheetToUse).GetUsedRange.ColumnCount
+                    ' The cells are read from the used range's first row and column, where the data begins.
+                    Dim topRow As Integer = wb.Worksheets(sheetToUse).GetUsedRange.TopRowIndex
+                    Dim leftColumn As Integer = wb.Worksheets(sheetToUse).GetUsedRange.LeftColumnIndex
 
                     ' Nothing comes back only when both counts are zero.
                     If rwCount = 0 AndAlso colCount = 0 Then Return Nothing
@@ -35,7 +38,7 @@ Public Module Excel
                         For iCol As Integer = 0 To colCount - 1
                             ' An empty header gets a default column name, and a duplicate header
                             ' makes Columns.Add throw.
-                            Dim ColName As String = wb.Worksheets(sheetToUse).Cells(0, iCol).DisplayText.Trim
+                            Dim ColName As String = wb.Worksheets(sheetToUse).Cells(topRow, leftColumn + iCol).DisplayText.Trim
                             dt.Columns.Add(ColName, System.Type.GetType("System.String"))
                         Next
                     Else
@@ -53,7 +56,7 @@ Public Module Excel
                         For iCol As Integer = 0 To colCount - 1
                             ' DisplayText is the formatted text, so numbers and dates arrive as
                             ' they are shown, not as raw values.
-                            dr(iCol) = wb.Worksheets(sheetToUse).Cells(iRow, iCol).DisplayText.Trim
+                            dr(iCol) = wb.Worksheets(sheetToUse).Cells(topRow + iRow, leftColumn + iCol).DisplayText.Trim
                         Next
                         dt.Rows.Add(dr)
                     Next

@@ -30,6 +30,10 @@ Public Class ExcelTests
             other.CreateCell(0).SetCellValue("x")
             other.CreateCell(2).SetCellValue(7)
             book.CreateSheet("Empty")
+            ' Data from C2 on: the table starts there.
+            Dim shifted = book.CreateSheet("Shifted")
+            shifted.CreateRow(1).CreateCell(2).SetCellValue("Name")
+            shifted.CreateRow(2).CreateCell(2).SetCellValue("Ann")
             Using stream = IO.File.Create(file)
                 book.Write(stream)
             End Using
@@ -46,6 +50,9 @@ Public Class ExcelTests
 
         Assert.Equal({({"Item", "Rate"}), ({"Tea", "25%"})}, Cells(LoadDataTableFromExcel(file, False, "NoSuchSheet")))
         Assert.Null(LoadDataTableFromExcel(file, True, "Empty"))
+        table = LoadDataTableFromExcel(file, True, "Shifted")
+        Assert.Equal({"Name"}, table.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
+        Assert.Equal({({"Ann"})}, Cells(table))
         Dim none = LoadDataTableFromExcel("", True)
         Assert.Equal({0, 0}, {none.Columns.Count, none.Rows.Count})
         Assert.Throws(Of FileNotFoundException)(Function() LoadDataTableFromExcel(file & ".missing", True))

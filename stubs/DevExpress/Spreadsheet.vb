@@ -60,12 +60,14 @@ Namespace DevExpress.Spreadsheet
                 Select(Function(i) m_Sheet.GetRow(i)).Where(Function(r) r IsNot Nothing AndAlso r.LastCellNum > 0).ToList()
             If rows.Count = 0 Then Return New Range
             Dim firstCol = rows.Min(Function(r) CInt(r.FirstCellNum))
-            Return New Range With {.RowCount = rows.Last.RowNum - rows.First.RowNum + 1,
+            Return New Range With {.TopRowIndex = rows.First.RowNum, .LeftColumnIndex = firstCol, .RowCount = rows.Last.RowNum - rows.First.RowNum + 1,
                 .ColumnCount = rows.Max(Function(r) CInt(r.LastCellNum)) - firstCol}
         End Function
     End Class
 
     Public Class Range
+        Public Property TopRowIndex As Integer
+        Public Property LeftColumnIndex As Integer
         Public Property RowCount As Integer
         Public Property ColumnCount As Integer
     End Class
