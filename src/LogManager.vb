@@ -138,9 +138,9 @@ Public Class LogManager
 #Region "Get Event Log"
     Public Function GetEventLog(ByVal LogPathFileName As String) As DataTable
         Dim LogFile As String = LogPathFileName
-        ' Names shorter than four characters make Substring throw. The compare is case-sensitive,
-        ' so ".PCR" gets ".pcr" appended.
-        If String.Compare(LogFile.Substring(LogFile.Length - 4, 4), ".pcr") <> 0 Then
+        ' Names shorter than four characters make Substring throw. The compare ignores case, so
+        ' ".PCR" is taken as the extension too.
+        If String.Compare(LogFile.Substring(LogFile.Length - 4, 4), ".pcr", True) <> 0 Then
             LogFile &= ".pcr" 'Append .pcr
         End If
         If My.Computer.FileSystem.FileExists(LogFile) = False Then
@@ -154,10 +154,9 @@ Public Class LogManager
         End With
 
         ''Load Log File
-        Dim myLogs() As String = My.Computer.FileSystem.ReadAllText(LogFile).Split(vbCrLf)
+        Dim myLogs() As String = My.Computer.FileSystem.ReadAllText(LogFile).Split(New String() {vbCrLf}, StringSplitOptions.None)
         Dim myLine() As String
-        ' As a Short, the counter overflows on a file with more than 32,767 pieces.
-        Dim iRow As Short
+        Dim iRow As Integer
         For iRow = 0 To myLogs.Length - 1
             myLine = myLogs(iRow).Split(vbTab)
             ' The piece after the final line break holds no entry, and this trim test skips it.
