@@ -1295,7 +1295,11 @@ Public Module PosUtilities
                 ShowWindow(hWnd, SW_SHOWNORMAL)
             End If
 
-            Do While hWnd.ToInt32() <= 0
+            ' Waits up to five seconds for the keyboard's window to appear.
+            Dim waited As Integer = 0
+            Do While hWnd.ToInt32() <= 0 AndAlso waited < 5000
+                Thread.Sleep(100)
+                waited += 100
                 hWnd = FindWindow(Nothing, "On-Screen Keyboard")
             Loop
 
