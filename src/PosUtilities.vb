@@ -1492,18 +1492,11 @@ Public Module PosUtilities
 #Region "Replace word for SQL insert string"
     Public Function [ChangeSQLWord](ByVal [text] As String) As String
         Dim result As String = ""
-        ' Change word "'"
-        text = CutDoubleChar(text, Chr(32))
+        ' Change word "'"; the rest is stored as it is written.
         For i As Short = 1 To text.Length
             Dim word As String = Mid(text, i, 1)
             If word = Chr(39) Then
                 result &= "''"
-            ElseIf word = Chr(91) Then
-                result &= "[[]"
-            ElseIf word = Chr(37) Then
-                result &= "[%]"
-            ElseIf word = Chr(95) Then
-                result &= "[_]"
             Else
                 result &= Mid(text, i, 1)
             End If

@@ -108,7 +108,7 @@ Public Class UtilityTests
     <Fact>
     Public Sub TextIsCleaned()
         Assert.Equal("a!b!c!d!e!f!g!h!i!j", ChangePathFileWord("a\b/c:d*e?f""g<h>i|j"))
-        Assert.Equal("it''s 5[%] [[]a[_]b]", ChangeSQLWord("it's   5% [a_b]"))
+        Assert.Equal("it''s   5% [a_b]", ChangeSQLWord("it's   5% [a_b]"))
         Assert.Equal("a,b", CutDoubleChar("a,,,,b", ","c))
     End Sub
 
