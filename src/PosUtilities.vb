@@ -1516,17 +1516,18 @@ Public Module PosUtilities
                 End If
             End If
 
-            Dim fs As New IO.FileStream(file, FileMode.CreateNew, FileAccess.Write)
-            Dim R As New IO.BinaryReader(s)
-            Dim w As New IO.BinaryWriter(fs)
+            Using fs As New IO.FileStream(file, FileMode.CreateNew, FileAccess.Write)
+                Dim R As New IO.BinaryReader(s)
+                Dim w As New IO.BinaryWriter(fs)
 
-            For i As Integer = 0 To R.BaseStream.Length - 1
-                Dim b As Byte = R.ReadByte
-                w.Write(b)
-            Next
+                For i As Integer = 0 To R.BaseStream.Length - 1
+                    Dim b As Byte = R.ReadByte
+                    w.Write(b)
+                Next
 
-            R.Close()
-            w.Close()
+                R.Close()
+                w.Close()
+            End Using
 
             Return True
         Catch ex As System.Exception
@@ -1574,11 +1575,12 @@ Public Module PosUtilities
             request.KeepAlive = False
             request.Timeout = connectionTimeout
             request.Method = WebRequestMethods.Ftp.DeleteFile
-            Dim response As FtpWebResponse = request.GetResponse()
-            If response.StatusCode = FtpStatusCode.FileActionOK Then
-                Return True
-            End If
-            Return False
+            Using response As FtpWebResponse = request.GetResponse()
+                If response.StatusCode = FtpStatusCode.FileActionOK Then
+                    Return True
+                End If
+                Return False
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -1628,11 +1630,13 @@ Public Module PosUtilities
                 Dim uriAddress As New Uri(address)
                 Dim objWebRequest As HttpWebRequest = WebRequest.Create(uriAddress)
 
-                If objWebRequest.GetResponse.ContentLength > 0 Then
-                    Dim myData As New IO.StreamReader(objWebRequest.GetResponse.GetResponseStream)
-                    result = myData.ReadToEnd()
-                    myData.Close()
-                End If
+                Using response As WebResponse = objWebRequest.GetResponse
+                    If response.ContentLength > 0 Then
+                        Dim myData As New IO.StreamReader(response.GetResponseStream)
+                        result = myData.ReadToEnd()
+                        myData.Close()
+                    End If
+                End Using
             End If
             Return result
 
@@ -1671,9 +1675,10 @@ Public Module PosUtilities
 #Region "Convert Binary and File Function"
     Public Function [ConvertFileToBytes](ByVal [PathFileName] As String) As Byte()
         Try
-            Dim fStream As New IO.FileStream(PathFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            Dim reader As New IO.BinaryReader(fStream)
-            Return reader.ReadBytes(Convert.ToInt32(fStream.Length))
+            Using fStream As New IO.FileStream(PathFileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+                Dim reader As New IO.BinaryReader(fStream)
+                Return reader.ReadBytes(Convert.ToInt32(fStream.Length))
+            End Using
         Catch ex As Exception
             Throw New Exception("Convert File to Bytes Error: " + ex.Message)
         End Try
