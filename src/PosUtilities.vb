@@ -1656,12 +1656,12 @@ Public Module PosUtilities
     Public Sub [WriteLog](ByVal [LogPathFile] As String, ByVal [LogMessage] As String)
         LogMessage = String.Format("[{0}]" & vbTab & "{1}" & vbCrLf, Now.ToString("yyyy-MM-dd HH:mm:ss"), LogMessage)
         Try
-            'Rename the log file when it grows larger than maxFileSize
+            'Rename the log file when it grows larger than maxFileSize; the time in the new name lets it happen more than once a day
             If My.Computer.FileSystem.FileExists(LogPathFile) Then
                 Dim maxFileSize As Integer = 1000000
                 Dim myFileInfo = My.Computer.FileSystem.GetFileInfo(LogPathFile)
                 If myFileInfo.Length > maxFileSize Then
-                    My.Computer.FileSystem.RenameFile(LogPathFile, myFileInfo.Name & "_" & Now.Date.ToString("yyyyMMdd") & ".log")
+                    My.Computer.FileSystem.RenameFile(LogPathFile, myFileInfo.Name & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".log")
                 End If
             End If
 

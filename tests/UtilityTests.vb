@@ -131,7 +131,7 @@ Public Class UtilityTests
         Assert.Matches("^\[\d{4}-\d\d-\d\d \d\d:\d\d:\d\d\]" & vbTab & "second$", lines(1))
         IO.File.WriteAllText(file, New String("x"c, 1000001))
         WriteLog(file, "third")
-        Assert.Equal(1000001, New FileInfo(Path.Combine(dir, "pos.log_" & Now.ToString("yyyyMMdd") & ".log")).Length)
+        Assert.Equal(1000001, New FileInfo(Directory.GetFiles(dir, "pos.log_" & Now.ToString("yyyyMMdd") & "_*.log").Single()).Length)
         Assert.EndsWith("third" & vbCrLf, IO.File.ReadAllText(file))
     End Sub
 
