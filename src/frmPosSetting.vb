@@ -74,12 +74,14 @@ Partial Friend Class frmPosSetting
 
     Private Sub btnSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveClose.Click
         Try
-            ' The button's DialogResult is OK, so a modal dialog still closes after this handler
-            ' even when the write fails.
+            ' The button's DialogResult is OK, so a modal dialog closes after this handler once the
+            ' file is written.
             SettingDataSet.Tables("Setting").WriteXml(FilePath)
         Catch ex As Exception
             Dim msg As String = "Can't update Setting file. (" & FilePath & ")" & vbCrLf & ex.Message
             ShowMessageBox(msg, "Warning", IconInformation.Warning, MessageButtons.OK, True, False)
+            ' A failed write keeps the dialog open.
+            Me.DialogResult = DialogResult.None
         End Try
     End Sub
 
