@@ -35,14 +35,16 @@ Public Class RegSetting
         Try
             ' OpenSubKey returns Nothing when the key does not exist, so a missing key fails here
             ' and lands in the Catch, which leaves the dialog disabled.
-            lstregEntry = My.Computer.Registry.CurrentUser.OpenSubKey(m_strRegKey).GetValueNames()
-            For i As Int16 = 0 To lstregEntry.Length - 1
-                Dim RegEntry As New RegisterEntry
-                RegEntry.Name = lstregEntry(i)
-                RegEntry.Value = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & m_strRegKey, lstregEntry(i), Nothing)
-                RegEntry.Type = My.Computer.Registry.CurrentUser.OpenSubKey(m_strRegKey).GetValueKind(lstregEntry(i))
-                ListOfRegisterEntry.Add(RegEntry)
-            Next
+            Using key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(m_strRegKey)
+                lstregEntry = key.GetValueNames()
+                For i As Int16 = 0 To lstregEntry.Length - 1
+                    Dim RegEntry As New RegisterEntry
+                    RegEntry.Name = lstregEntry(i)
+                    RegEntry.Value = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\" & m_strRegKey, lstregEntry(i), Nothing)
+                    RegEntry.Type = key.GetValueKind(lstregEntry(i))
+                    ListOfRegisterEntry.Add(RegEntry)
+                Next
+            End Using
             ' Set only after every value has been read, so any failure above leaves Show and
             ' ShowDialog doing nothing.
             canOpenDialog = True
@@ -75,15 +77,16 @@ Public Class RegSetting
             ' None tells the caller that the registry could not be read and no form was shown.
             Return DialogResult.None
         End If
-        Dim frm As New frmRegSetting(ListOfRegisterEntry, m_strRegKey, m_showSkinCombo)
-        frm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
-        frm.ControlBox = True
-        frm.MinimizeBox = False
-        frm.MaximizeBox = False
-        If m_lstRegCombo.Count > 0 Then frm.listOfRegCombo = m_lstRegCombo
-        If ColumnsSecure.Trim.Length > 0 Then frm.ColumnsSecure = ColumnsSecure.Trim()
-        If ColumnsHide.Trim.Length > 0 Then frm.ColumnsHide = ColumnsHide.Trim()
-        Return ShowBGScreen(frm, 75)
+        Using frm As New frmRegSetting(ListOfRegisterEntry, m_strRegKey, m_showSkinCombo)
+            frm.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Sizable
+            frm.ControlBox = True
+            frm.MinimizeBox = False
+            frm.MaximizeBox = False
+            If m_lstRegCombo.Count > 0 Then frm.listOfRegCombo = m_lstRegCombo
+            If ColumnsSecure.Trim.Length > 0 Then frm.ColumnsSecure = ColumnsSecure.Trim()
+            If ColumnsHide.Trim.Length > 0 Then frm.ColumnsHide = ColumnsHide.Trim()
+            Return ShowBGScreen(frm, 75)
+        End Using
     End Function
     ''' <summary>
     ''' Entries are appended with no duplicate check, so the same RegKey can be added more than

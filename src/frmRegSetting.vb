@@ -128,9 +128,11 @@ Friend Class frmRegSetting
 
     Private Sub btnSaveClose_Click(sender As Object, e As EventArgs) Handles btnSaveClose.Click
         Try
-            ' If the key does not exist, OpenSubKey returns Nothing and this line throws, so the
+            ' If the key does not exist, OpenSubKey returns Nothing and GetValueNames throws, so the
             ' Catch reports it before any value is written.
-            Dim keys = My.Computer.Registry.CurrentUser.OpenSubKey(m_strRegKey).GetValueNames()
+            Using key As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(m_strRegKey)
+                Dim keys = key.GetValueNames()
+            End Using
 
             For Each itm In ListOfRegisterEntryWithOutPassword
                 ' Only String-kind values are written back. Edits to entries of any other kind are
