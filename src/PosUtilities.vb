@@ -1631,7 +1631,8 @@ Public Module PosUtilities
                 Dim objWebRequest As HttpWebRequest = WebRequest.Create(uriAddress)
 
                 Using response As WebResponse = objWebRequest.GetResponse
-                    If response.ContentLength > 0 Then
+                    ' A page sent in chunks has no length (-1) and is read too.
+                    If response.ContentLength <> 0 Then
                         Dim myData As New IO.StreamReader(response.GetResponseStream)
                         result = myData.ReadToEnd()
                         myData.Close()

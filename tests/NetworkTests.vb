@@ -77,14 +77,14 @@ Public Class NetworkTests
         Dim web As New HttpListener()
         web.Prefixes.Add($"http://127.0.0.1:{port}/")
         web.Start()
-        ' Answers the four requests with their method, path and body, then closes.
+        ' Answers the five requests with their method, path and body, the last in chunks, then closes.
         Dim server = Threading.Tasks.Task.Run(Sub()
-                                                  For i = 1 To 4
+                                                  For i = 1 To 5
                                                       Dim ctx = web.GetContext()
                                                       Dim body = New StreamReader(ctx.Request.InputStream).ReadToEnd()
                                                       Dim answer = Text.Encoding.UTF8.GetBytes(ctx.Request.HttpMethod & " " & ctx.Request.Url.AbsolutePath & " " & body)
                                                       ctx.Response.KeepAlive = False
-                                                      ctx.Response.ContentLength64 = answer.Length
+                                                      If i < 5 Then ctx.Response.ContentLength64 = answer.Length Else ctx.Response.SendChunked = True
                                                       ctx.Response.OutputStream.Write(answer, 0, answer.Length)
                                                       ctx.Response.Close()
                                                   Next
@@ -95,6 +95,7 @@ Public Class NetworkTests
             For i = 1 To 3
                 Assert.Equal("POST /page <a>1</a>", GetWebResponse(url, "<a>1</a>"))
             Next
+            Assert.Equal("GET /page ", GetWebResponse(url))
             Assert.Equal("GET /page ", GetWebResponse(url))
             Assert.True(server.Wait(10000))
             Assert.Equal("", GetWebResponse($"http://127.0.0.1:{FreePort()}/"))
