@@ -1657,7 +1657,8 @@ Public Module PosUtilities
     Public Sub [WriteLog](ByVal [LogPathFile] As String, ByVal [LogMessage] As String)
         LogMessage = String.Format("[{0}]" & vbTab & "{1}" & vbCrLf, Now.ToString("yyyy-MM-dd HH:mm:ss"), LogMessage)
         Try
-            'Rename the log file when it grows larger than maxFileSize; the time in the new name lets it happen more than once a day
+            'Rename the log file when it grows larger than maxFileSize
+            'The time in the new name lets this happen more than once a day
             If My.Computer.FileSystem.FileExists(LogPathFile) Then
                 Dim maxFileSize As Integer = 1000000
                 Dim myFileInfo = My.Computer.FileSystem.GetFileInfo(LogPathFile)
