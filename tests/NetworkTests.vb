@@ -20,14 +20,7 @@ Public Class NetworkTests
         Dim listener As New Winsock()
         AddHandler listener.ReceiveData, Sub(ip, msg) got.Add(ip & "|" & msg)
         listener.StartListen(port)
-        Dim sender As New Winsock()
         Dim item As String = Nothing
-        sender.SendData("127.0.0.1", port, "hello")
-        Assert.True(got.TryTake(item, 10000))
-        Assert.Equal("127.0.0.1|hello", item)
-        sender.SendData("127.0.0.1", port, "second")
-        Assert.True(got.TryTake(item, 10000))
-        Assert.Equal("127.0.0.1|second", item)
         ' The listener closes each connection once its message is read.
         Using raw As New TcpClient("127.0.0.1", port)
             raw.GetStream().Write({65}, 0, 1)
@@ -35,9 +28,19 @@ Public Class NetworkTests
             Assert.Equal(0, raw.GetStream().Read(New Byte(0) {}, 0, 1))
         End Using
         Assert.True(got.TryTake(item, 10000))
+        Assert.Equal("127.0.0.1|A", item)
+        Dim sender As New Winsock()
+        sender.SendData("127.0.0.1", port, "hello")
+        Assert.True(got.TryTake(item, 10000))
+        Assert.Equal("127.0.0.1|hello", item)
+        sender.SendData("127.0.0.1", port, "second")
+        Assert.True(got.TryTake(item, 10000))
+        Assert.Equal("127.0.0.1|second", item)
         ' Dispose frees the port.
-        listener.Dispose()
-        Dim again As New TcpListener(IPAddress.Any, port)
+        Dim idle As New Winsock(), idlePort = FreePort()
+        idle.StartListen(idlePort)
+        idle.Dispose()
+        Dim again As New TcpListener(IPAddress.Any, idlePort)
         again.Start()
         again.Stop()
     End Sub
