@@ -25,11 +25,12 @@ Public Module Excel
                     End If
                     Dim rwCount As Integer = 0
                     Dim colCount As Integer = 0
-                    rwCount = wb.Worksheets(sheetToUse).GetUsedRange.RowCount
-                    colCount = wb.Worksheets(sheetToUse).GetUsedRange.ColumnCount
+                    Dim usedRange As Range = wb.Worksheets(sheetToUse).GetUsedRange
+                    rwCount = usedRange.RowCount
+                    colCount = usedRange.ColumnCount
                     ' The cells are read from the used range's first row and column, where the data begins.
-                    Dim topRow As Integer = wb.Worksheets(sheetToUse).GetUsedRange.TopRowIndex
-                    Dim leftColumn As Integer = wb.Worksheets(sheetToUse).GetUsedRange.LeftColumnIndex
+                    Dim topRow As Integer = usedRange.TopRowIndex
+                    Dim leftColumn As Integer = usedRange.LeftColumnIndex
 
                     ' Nothing comes back only when both counts are zero.
                     If rwCount = 0 AndAlso colCount = 0 Then Return Nothing
