@@ -54,7 +54,7 @@ Friend Class WaitForm1
     ''' A double-click on the panel or the layout closes the wait form currently shown through
     ''' SplashScreenManager.
     ''' </summary>
-    Private Sub progressPanel1_Click(sender As Object, e As EventArgs) Handles progressPanel1.DoubleClick, tableLayoutPanel1.MouseDoubleClick
+    Private Sub progressPanel1_DoubleClick(sender As Object, e As EventArgs) Handles progressPanel1.DoubleClick, tableLayoutPanel1.MouseDoubleClick
         DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm()
     End Sub
 End Class

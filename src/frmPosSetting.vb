@@ -61,7 +61,7 @@ Partial Friend Class frmPosSetting
         LoadAeroGlass()
 
     End Sub
-    Private Sub frmPosSetting2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPosSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' SettingDataSet must be set before the form loads, and it must hold a "Setting" table
         ' with at least three columns, or these lines throw.
         Me.DataGridView1.DataSource = SettingDataSet.Tables("Setting")

@@ -23,12 +23,12 @@ Partial Class frmShowLog
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmShowLog))
         Me.RibbonControl = New DevExpress.XtraBars.Ribbon.RibbonControl()
         Me.btnDelete = New DevExpress.XtraBars.BarButtonItem()
-        Me.btnCollapse = New DevExpress.XtraBars.BarButtonItem()
-        Me.btnExpand = New DevExpress.XtraBars.BarButtonItem()
+        Me.btnExpandAll = New DevExpress.XtraBars.BarButtonItem()
+        Me.btnCollapseAll = New DevExpress.XtraBars.BarButtonItem()
         Me.mnuFilterPanel = New DevExpress.XtraBars.BarButtonItem()
         Me.mnuFilterRow = New DevExpress.XtraBars.BarButtonItem()
         Me.btnClose = New DevExpress.XtraBars.BarButtonItem()
-        Me.btnShowCallMerg = New DevExpress.XtraBars.BarCheckItem()
+        Me.btnShowCellMerge = New DevExpress.XtraBars.BarCheckItem()
         Me.mnuExport = New DevExpress.XtraBars.BarSubItem()
         Me.mnuExportExcel = New DevExpress.XtraBars.BarButtonItem()
         Me.mnuExportHTML = New DevExpress.XtraBars.BarButtonItem()
@@ -62,7 +62,7 @@ Partial Class frmShowLog
         Me.RibbonControl.ApplicationButtonText = Nothing
         Me.RibbonControl.ExpandCollapseItem.Id = 0
         Me.RibbonControl.ExpandCollapseItem.Name = ""
-        Me.RibbonControl.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.RibbonControl.ExpandCollapseItem, Me.btnDelete, Me.btnCollapse, Me.btnExpand, Me.mnuFilterPanel, Me.mnuFilterRow, Me.btnClose, Me.btnShowCallMerg, Me.mnuExport, Me.mnuExportExcel, Me.mnuExportHTML, Me.mnuExportPDF, Me.mnuExportText})
+        Me.RibbonControl.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.RibbonControl.ExpandCollapseItem, Me.btnDelete, Me.btnExpandAll, Me.btnCollapseAll, Me.mnuFilterPanel, Me.mnuFilterRow, Me.btnClose, Me.btnShowCellMerge, Me.mnuExport, Me.mnuExportExcel, Me.mnuExportHTML, Me.mnuExportPDF, Me.mnuExportText})
         Me.RibbonControl.Location = New System.Drawing.Point(0, 0)
         Me.RibbonControl.MaxItemId = 14
         Me.RibbonControl.Name = "RibbonControl"
@@ -80,19 +80,19 @@ Partial Class frmShowLog
         Me.btnDelete.LargeGlyph = CType(resources.GetObject("btnDelete.LargeGlyph"), System.Drawing.Image)
         Me.btnDelete.Name = "btnDelete"
         '
-        'btnCollapse
+        'btnExpandAll
         '
-        Me.btnCollapse.Caption = "Expand All Group"
-        Me.btnCollapse.Glyph = CType(resources.GetObject("btnCollapse.Glyph"), System.Drawing.Image)
-        Me.btnCollapse.Id = 2
-        Me.btnCollapse.Name = "btnCollapse"
+        Me.btnExpandAll.Caption = "Expand All Group"
+        Me.btnExpandAll.Glyph = CType(resources.GetObject("btnExpandAll.Glyph"), System.Drawing.Image)
+        Me.btnExpandAll.Id = 2
+        Me.btnExpandAll.Name = "btnExpandAll"
         '
-        'btnExpand
+        'btnCollapseAll
         '
-        Me.btnExpand.Caption = "Collapse All Group"
-        Me.btnExpand.Glyph = CType(resources.GetObject("btnExpand.Glyph"), System.Drawing.Image)
-        Me.btnExpand.Id = 3
-        Me.btnExpand.Name = "btnExpand"
+        Me.btnCollapseAll.Caption = "Collapse All Group"
+        Me.btnCollapseAll.Glyph = CType(resources.GetObject("btnCollapseAll.Glyph"), System.Drawing.Image)
+        Me.btnCollapseAll.Id = 3
+        Me.btnCollapseAll.Name = "btnCollapseAll"
         '
         'mnuFilterPanel
         '
@@ -115,12 +115,12 @@ Partial Class frmShowLog
         Me.btnClose.LargeGlyph = CType(resources.GetObject("btnClose.LargeGlyph"), System.Drawing.Image)
         Me.btnClose.Name = "btnClose"
         '
-        'btnShowCallMerg
+        'btnShowCellMerge
         '
-        Me.btnShowCallMerg.Caption = "Show Call Merg"
-        Me.btnShowCallMerg.Id = 8
-        Me.btnShowCallMerg.LargeGlyph = CType(resources.GetObject("btnShowCallMerg.LargeGlyph"), System.Drawing.Image)
-        Me.btnShowCallMerg.Name = "btnShowCallMerg"
+        Me.btnShowCellMerge.Caption = "Show Call Merg"
+        Me.btnShowCellMerge.Id = 8
+        Me.btnShowCellMerge.LargeGlyph = CType(resources.GetObject("btnShowCellMerge.LargeGlyph"), System.Drawing.Image)
+        Me.btnShowCellMerge.Name = "btnShowCellMerge"
         '
         'mnuExport
         '
@@ -177,10 +177,10 @@ Partial Class frmShowLog
         '
         'RibbonPageGroup2
         '
-        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnShowCallMerg)
+        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnShowCellMerge)
         Me.RibbonPageGroup2.ItemLinks.Add(Me.mnuExport, True)
-        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnCollapse)
-        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnExpand)
+        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnExpandAll)
+        Me.RibbonPageGroup2.ItemLinks.Add(Me.btnCollapseAll)
         Me.RibbonPageGroup2.Name = "RibbonPageGroup2"
         Me.RibbonPageGroup2.ShowCaptionButton = False
         Me.RibbonPageGroup2.Text = "View"
@@ -333,12 +333,12 @@ Partial Class frmShowLog
     Friend WithEvents RibbonPageGroup1 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
     Friend WithEvents RibbonStatusBar As DevExpress.XtraBars.Ribbon.RibbonStatusBar
     Friend WithEvents btnDelete As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents btnCollapse As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents btnExpand As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnExpandAll As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnCollapseAll As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents mnuFilterPanel As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents mnuFilterRow As DevExpress.XtraBars.BarButtonItem
     Friend WithEvents btnClose As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents btnShowCallMerg As DevExpress.XtraBars.BarCheckItem
+    Friend WithEvents btnShowCellMerge As DevExpress.XtraBars.BarCheckItem
     Friend WithEvents RibbonPageGroup4 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
     Friend WithEvents RibbonPageGroup2 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
     Friend WithEvents RibbonPageGroup3 As DevExpress.XtraBars.Ribbon.RibbonPageGroup

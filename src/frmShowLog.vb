@@ -151,7 +151,7 @@ Friend Class frmShowLog
             .Columns("Category").BestFit()
             .Columns("User").BestFit()
 
-            ' Grid lines start hidden, and btnShowCallMerg turns them back on only while cells are
+            ' Grid lines start hidden, and btnShowCellMerge turns them back on only while cells are
             ' merged.
             .OptionsView.ShowHorizontalLines = False
             .OptionsView.ShowVerticalLines = False
@@ -259,8 +259,8 @@ Friend Class frmShowLog
         End If
     End Sub
 
-    Private Sub btnShowCallMerg_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnShowCallMerg.CheckedChanged
-        GridView1.OptionsView.AllowCellMerge = btnShowCallMerg.Checked
+    Private Sub btnShowCellMerge_CheckedChanged(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnShowCellMerge.CheckedChanged
+        GridView1.OptionsView.AllowCellMerge = btnShowCellMerge.Checked
 
         If GridView1.OptionsView.AllowCellMerge = False Then
             GridView1.OptionsView.ShowHorizontalLines = False
@@ -271,17 +271,11 @@ Friend Class frmShowLog
         End If
     End Sub
 
-    ''' <summary>
-    ''' This handler follows the button's caption, "Collapse All Group", not its name.
-    ''' </summary>
-    Private Sub btnExpand_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnExpand.ItemClick
+    Private Sub btnCollapseAll_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnCollapseAll.ItemClick
         GridView1.CollapseAllGroups()
     End Sub
 
-    ''' <summary>
-    ''' This handler follows the button's caption, "Expand All Group", not its name.
-    ''' </summary>
-    Private Sub btnCollapse_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnCollapse.ItemClick
+    Private Sub btnExpandAll_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles btnExpandAll.ItemClick
         GridView1.ExpandAllGroups()
     End Sub
 

@@ -35,7 +35,7 @@ Public Class EventViewerTests
                         filtered.AddRange(cells())
                         Field(Of Object)(f, "mnuFilterPanel").PerformClick()
                         panelShown = Field(Of Label)(gv, "m_FilterPanel").Visible
-                        Field(Of Object)(f, "btnShowCallMerg").PerformClick()
+                        Field(Of Object)(f, "btnShowCellMerge").PerformClick()
                         borders = Field(Of Object)(gv, "Grid").CellBorderStyle
 
                         ' Both days shown (the grid is bound once per day): a box over each column, Description filters too.
