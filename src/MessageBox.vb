@@ -67,16 +67,16 @@ Class MessageBox
         PictureBox1.Image = ImageList1.Images(m_intIcon)
 
         Me.Appearance.BackColor = lblText.BackColor
-        ' 0 shows OK, 1 shows Yes/No, and 2 shows Yes/No/Cancel. Any other value shows no button.
+        ' Any value outside MessageButtons shows no button.
         Select Case m_intButtons
-            Case 0
+            Case MessageButtons.OK
                 btnOKcancel.Image = ImageList2.Images(0)
                 btnOKcancel.Visible = True
                 btnOKcancel.DialogResult = System.Windows.Forms.DialogResult.OK
-            Case 1
+            Case MessageButtons.YesNo
                 btnNo.Visible = True
                 btnYes.Visible = True
-            Case 2
+            Case MessageButtons.YesNoCancel
                 btnNo.Visible = True
                 btnYes.Visible = True
                 btnOKcancel.Text = "&Cancel"

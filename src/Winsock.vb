@@ -100,8 +100,8 @@ Public Class Winsock
             serverSocket.Close()
             StartListen(serverPort)
         Catch ex As SocketException
-            ' 10054 is the Winsock code for a connection reset by the peer, which is ignored.
-            If ex.ErrorCode = 10054 Then Return
+            ' A connection reset by the peer is ignored.
+            If ex.ErrorCode = SocketError.ConnectionReset Then Return
             Throw (ex)
         End Try
     End Sub
