@@ -18,7 +18,7 @@ Public Module Excel
                 If wb.Path.Trim.Length > 0 Then
                     Dim sheetToUse As Integer = 0 'Defaults to use first sheet only. If sheetname is set, will load sheet by name.
                     If SheetName.Trim.Length > 0 Then
-                        Dim ws As Worksheet = wb.Worksheets.Where(Function(q) q.Name = SheetName).Select(Function(w) w).FirstOrDefault
+                        Dim ws As Worksheet = wb.Worksheets.Where(Function(q) q.Name = SheetName).FirstOrDefault
                         ' A sheet name that matches no worksheet falls back to the first sheet
                         ' without any error.
                         If Not ws Is Nothing Then sheetToUse = ws.Index
@@ -40,13 +40,13 @@ Public Module Excel
                             ' An empty header gets a default column name, and a duplicate header
                             ' makes Columns.Add throw.
                             Dim ColName As String = wb.Worksheets(sheetToUse).Cells(topRow, leftColumn + iCol).DisplayText.Trim
-                            dt.Columns.Add(ColName, System.Type.GetType("System.String"))
+                            dt.Columns.Add(ColName, GetType(String))
                         Next
                     Else
                         ' Names are 1-based, so three columns become Column1, Column2 and Column3.
                         For iCol As Integer = 1 To colCount
                             Dim ColName As String = "Column" & iCol
-                            dt.Columns.Add(ColName, System.Type.GetType("System.String"))
+                            dt.Columns.Add(ColName, GetType(String))
                         Next
                     End If
 

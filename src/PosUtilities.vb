@@ -394,8 +394,7 @@ Public Module PosUtilities
     ''' <returns>System.Array</returns>
     ''' <remarks></remarks>
     Public Function [GetCommandLineArgs]() As System.Array
-        Dim args() As String = System.Environment.GetCommandLineArgs()
-        Return args
+        Return System.Environment.GetCommandLineArgs()
     End Function
     ''' <summary>
     ''' Get command path
@@ -460,7 +459,7 @@ Public Module PosUtilities
         Dim mos As New System.Management.ManagementObjectSearcher("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = 'TRUE'")
         Dim mojc As System.Management.ManagementObjectCollection = mos.Get
         For Each mo As System.Management.ManagementObject In mojc
-            Dim ipAddressesValue As String() = (DirectCast(mo("IPAddress"), String()))
+            Dim ipAddressesValue As String() = DirectCast(mo("IPAddress"), String())
 
             For Each ipAddressValue As String In ipAddressesValue
                 ipAddresses.Add(ipAddressValue)
@@ -494,7 +493,6 @@ Public Module PosUtilities
     Public Function [GetMacAddress]() As System.Collections.ArrayList
         Dim macAddresses As New System.Collections.ArrayList
         Dim nics() As System.Net.NetworkInformation.NetworkInterface = System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
-        Dim macAddress As String = ""
 
         For Each nic As System.Net.NetworkInformation.NetworkInterface In nics
             If (nic.GetPhysicalAddress.ToString.Length = 12) Then
@@ -511,9 +509,7 @@ Public Module PosUtilities
     ''' <returns>String</returns>
     ''' <remarks></remarks>
     Private Function [AddMacAddressSymbol](ByVal [MacAddress] As String) As String
-        Dim AddSymbol As String
-        AddSymbol = MacAddress.Substring(0, 2) & ":" & MacAddress.Substring(2, 2) & ":" & MacAddress.Substring(4, 2) & ":" & MacAddress.Substring(6, 2) & ":" & MacAddress.Substring(8, 2) & ":" & MacAddress.Substring(10, 2)
-        Return AddSymbol
+        Return MacAddress.Substring(0, 2) & ":" & MacAddress.Substring(2, 2) & ":" & MacAddress.Substring(4, 2) & ":" & MacAddress.Substring(6, 2) & ":" & MacAddress.Substring(8, 2) & ":" & MacAddress.Substring(10, 2)
     End Function
     ''' <summary>
     ''' Get Main-Board Serial Number
@@ -537,7 +533,7 @@ Public Module PosUtilities
         Dim SumCode As Short = 0
         Dim arrayString() As String = MbSerialNumber.Split("-")
         For i As Short = 0 To arrayString.Count - 1
-            Dim VlText As String = arrayString(i).ToString
+            Dim VlText As String = arrayString(i)
             Dim Vl As Short = CInt(VlText.Substring(VlText.Length - 1, 1))
             SumCode += Vl
         Next
@@ -564,9 +560,7 @@ Public Module PosUtilities
         Return result
     End Function
     Public Function [GetMyDocumentsPath]() As String
-        Dim Personal As DirectoryInfo
-        Personal = New DirectoryInfo(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal))
-        Return Personal.FullName
+        Return New DirectoryInfo(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)).FullName
     End Function
     ''' <summary>
     ''' Get OS full name
@@ -593,9 +587,7 @@ Public Module PosUtilities
         Return Environment.GetEnvironmentVariable("SystemRoot")
     End Function
     Public Function [GetWindowsSystemPath]() As String
-        Dim Sys As DirectoryInfo
-        Sys = New DirectoryInfo(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System))
-        Return Sys.FullName
+        Return New DirectoryInfo(System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)).FullName
     End Function
     ''' <summary>
     ''' Get temp path
@@ -616,7 +608,7 @@ Public Module PosUtilities
             Dim SumCheckCode As Short = ArrayCode(ArrayCode.Length - 1)
             Dim SumCode As Short = 0
             For i As Short = 0 To ArrayCode.Count - 2
-                Dim VlText As String = ArrayCode(i).ToString
+                Dim VlText As String = ArrayCode(i)
                 Dim Vl As Short = CInt(VlText.Substring(VlText.Length - 1, 1))
                 SumCode += Vl
             Next
@@ -689,9 +681,6 @@ Public Module PosUtilities
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub [CloseFormEffect](ByVal [form] As Form)
-        Dim tHeight As Single = [form].Height
-        Dim tStep As Single = 0
-
         While [form].Height > 36
             Dim tNewHeight As Short = [form].Height - 50
             If tNewHeight < 36 Then
@@ -1305,7 +1294,7 @@ Public Module PosUtilities
 
             SetWindowPos(hWnd, HWND_TOPMOST, [Left], [Top], [Width], [Height], 0)
         Catch ex As System.Exception
-            ShowMessageBox(ex.Message.ToString, "Alert", PosUtilities.IconInformation.Warning, PosUtilities.MessageButtons.OK, False, False)
+            ShowMessageBox(ex.Message, "Alert", PosUtilities.IconInformation.Warning, PosUtilities.MessageButtons.OK, False, False)
         End Try
     End Sub
     Public Sub [CloseWindowsKeyboard]()
@@ -1507,7 +1496,6 @@ Public Module PosUtilities
 #Region "Create File"
     Public Function [CreateFileFromStream](ByVal [Stream] As IO.Stream, ByVal [file] As String, Optional ByVal [overWrite] As Boolean = True) As Boolean
         Try
-            Dim s As IO.Stream = Stream
             If My.Computer.FileSystem.FileExists(file) Then
                 If overWrite = True Then
                     IO.File.Delete(file)
@@ -1517,7 +1505,7 @@ Public Module PosUtilities
             End If
 
             Using fs As New IO.FileStream(file, FileMode.CreateNew, FileAccess.Write)
-                Dim R As New IO.BinaryReader(s)
+                Dim R As New IO.BinaryReader(Stream)
                 Dim w As New IO.BinaryWriter(fs)
 
                 For i As Integer = 0 To R.BaseStream.Length - 1

@@ -56,9 +56,9 @@ Friend Class frmRegSetting
         For Each itm In ListOfRegisterEntry
             ' "createdate" is never shown or saved. With the skin list on, the "skin" entry only
             ' preselects the list item and is written back from it.
-            If itm.Name.ToString.ToLower <> "createdate" Then
+            If itm.Name.ToLower <> "createdate" Then
                 If m_showSkin Then
-                    If itm.Name.ToString.ToLower <> "skin" Then
+                    If itm.Name.ToLower <> "skin" Then
                         Me.ListOfRegisterEntry.Add(itm)
                     Else
                         m_strSelectSkin = itm.Value
@@ -73,11 +73,9 @@ Friend Class frmRegSetting
     Private Sub frmRegSetting_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' This runs on Load, after the constructor, so ColumnsHide and ColumnsSecure must be set
         ' before the form is shown.
-        Dim str As String = ColumnsHide
-        Dim strArr1() As String = str.Split(New Char() {","c})
+        Dim strArr1() As String = ColumnsHide.Split(New Char() {","c})
 
-        str = ColumnsSecure
-        Dim strArr2() As String = str.Split(New Char() {","c})
+        Dim strArr2() As String = ColumnsSecure.Split(New Char() {","c})
 
         For Each itm In Me.ListOfRegisterEntry
             ' An entry named in ColumnsHide goes into neither list, so it is neither shown nor

@@ -98,10 +98,9 @@ Friend Class frmShowLog
     End Sub
 
     Private Sub AddEventLog(ByVal LogPathFileName As String)
-        Dim TxtFile As String = LogPathFileName
         Dim LogContent As String
 
-        LogContent = My.Computer.FileSystem.ReadAllText(TxtFile)
+        LogContent = My.Computer.FileSystem.ReadAllText(LogPathFileName)
         Dim srt() As String = LogContent.Split(vbCr)
         Dim i As Short
         Dim srtPart() As String

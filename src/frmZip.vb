@@ -211,7 +211,7 @@ Partial Friend Class frmZip
             Dim dirs As [String]() = Directory.GetDirectories(targetdir)
             For Each dirc As [String] In dirs
                 ' The return value is discarded; each level adds straight into m_fileCounts.
-                FolderContentsCount(dirc.ToString())
+                FolderContentsCount(dirc)
             Next dirc
             Return m_fileCounts
 
