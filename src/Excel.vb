@@ -1,4 +1,3 @@
-Imports System.IO
 Imports DevExpress.Spreadsheet
 Imports DevExpress.XtraPrinting
 

@@ -1,5 +1,3 @@
-Imports DevExpress.XtraEditors
-
 Partial Class FormBGScreen
     Dim m_Form As Form = Nothing
 

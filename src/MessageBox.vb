@@ -1,4 +1,3 @@
-Imports DevExpress.Utils
 Imports DevExpress.Skins
 
 Class MessageBox

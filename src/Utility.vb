@@ -1,7 +1,3 @@
-Imports System.Windows.Forms
-Imports System.Data.OleDb
-Imports System.Xml.XPath.XPathDocument
-
 Partial Public Class Utility
 
 

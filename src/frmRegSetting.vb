@@ -1,9 +1,5 @@
 Imports System.ComponentModel
 Imports DevExpress.Skins
-Imports System.Runtime.InteropServices
-Imports System.Drawing
-Imports System.Windows.Forms
-Imports PosUtilities.DWM
 Imports PosUtilities.DWM.Win32_API
 
 Friend Class frmRegSetting
