@@ -184,9 +184,9 @@ Public Class LogManager
             ShowMessageBox("Can't find event log folder.", "Warning", IconInformation.Critical, MessageButtons.OK, True, False)
             Exit Sub
         End If
-        Dim ShowEventBrowner As New frmShowLog(strLogPath) With {.WindowState = WindowsState}
-        ShowEventBrowner.ShowDialog()
-        ShowEventBrowner = Nothing
+        Dim ShowEventBrowser As New frmShowLog(strLogPath) With {.WindowState = WindowsState}
+        ShowEventBrowser.ShowDialog()
+        ShowEventBrowser = Nothing
     End Sub
 
     Public Sub ShowEventViewer(ByVal PathEventLog As String)
@@ -194,9 +194,9 @@ Public Class LogManager
             ShowMessageBox("Can't find event log folder.", "Warning", IconInformation.Critical, MessageButtons.OK, True, False)
             Exit Sub
         End If
-        Dim ShowEventBrowner As New frmShowLog(PathEventLog)
-        ShowEventBrowner.ShowDialog()
-        ShowEventBrowner = Nothing
+        Dim ShowEventBrowser As New frmShowLog(PathEventLog)
+        ShowEventBrowser.ShowDialog()
+        ShowEventBrowser = Nothing
     End Sub
 
 #End Region

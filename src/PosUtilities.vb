@@ -1103,15 +1103,15 @@ Public Module PosUtilities
     ''' <remarks></remarks>
     Public Function [UnZip](ByVal [zipFileName] As String, ByVal [targetDirectory] As String, ByVal [password] As String, Optional ByVal [showDialog] As Boolean = False) As Boolean
         If showDialog Then
-            Dim objProuctfrmZip As New frmZip
-            objProuctfrmZip.Text = "Extracting..."
-            objProuctfrmZip.ZipFilename = zipFileName
-            objProuctfrmZip.TargetDirectory = targetDirectory
-            objProuctfrmZip.Password = password
-            objProuctfrmZip.Action = frmZip.Method.Unzip
+            Dim objFrmZip As New frmZip
+            objFrmZip.Text = "Extracting..."
+            objFrmZip.ZipFilename = zipFileName
+            objFrmZip.TargetDirectory = targetDirectory
+            objFrmZip.Password = password
+            objFrmZip.Action = frmZip.Method.Unzip
 
-            objProuctfrmZip.ShowDialog()
-            Return objProuctfrmZip.Result
+            objFrmZip.ShowDialog()
+            Return objFrmZip.Result
         Else
             Dim objFastZip As New ICSharpCode.SharpZipLib.Zip.FastZip
             objFastZip.CreateEmptyDirectories = True
@@ -1137,17 +1137,17 @@ Public Module PosUtilities
     ''' <remarks></remarks>
     Public Function [Zip](ByVal [zipFileName] As String, ByVal [sourceDirectory] As String, ByVal [subDirectory] As Boolean, ByVal [fileFilter] As String, ByVal [password] As String, Optional ByVal [showDialog] As Boolean = False) As Boolean
         If showDialog Then
-            Dim objProuctfrmZip As New frmZip
-            objProuctfrmZip.Text = "Compressing..."
-            objProuctfrmZip.ZipFilename = zipFileName
-            objProuctfrmZip.SourceDirectory = sourceDirectory
-            objProuctfrmZip.SubDirectory = subDirectory
-            objProuctfrmZip.Password = password
-            objProuctfrmZip.Action = frmZip.Method.Zip
-            objProuctfrmZip.FileFilter = fileFilter
+            Dim objFrmZip As New frmZip
+            objFrmZip.Text = "Compressing..."
+            objFrmZip.ZipFilename = zipFileName
+            objFrmZip.SourceDirectory = sourceDirectory
+            objFrmZip.SubDirectory = subDirectory
+            objFrmZip.Password = password
+            objFrmZip.Action = frmZip.Method.Zip
+            objFrmZip.FileFilter = fileFilter
 
-            objProuctfrmZip.ShowDialog()
-            Return objProuctfrmZip.Result
+            objFrmZip.ShowDialog()
+            Return objFrmZip.Result
         Else
             Dim objFastZip As New ICSharpCode.SharpZipLib.Zip.FastZip()
             objFastZip.CreateEmptyDirectories = True
@@ -1706,7 +1706,7 @@ Public Module PosUtilities
         End If
 
         For Each ctl As Control In form.Controls
-            ApplyBacicControl_Text(languageCaptions, form.Name, ctl, fontName, fontGDI, captionNumber)
+            ApplyBasicControl_Text(languageCaptions, form.Name, ctl, fontName, fontGDI, captionNumber)
         Next
         'Barmanager Dev-v13.2
         If barManager IsNot Nothing Then
@@ -1716,7 +1716,7 @@ Public Module PosUtilities
         End If
 
     End Sub
-    Private Sub [ApplyBacicControl_Text](ByVal [languageCaptions] As List(Of LanguageCaption), ByVal [formName] As String, ByVal [ctl] As Control, ByVal [fontName] As String, ByVal [fontGDI] As Short, ByVal [CaptionNumber] As Short)
+    Private Sub [ApplyBasicControl_Text](ByVal [languageCaptions] As List(Of LanguageCaption), ByVal [formName] As String, ByVal [ctl] As Control, ByVal [fontName] As String, ByVal [fontGDI] As Short, ByVal [CaptionNumber] As Short)
         ChangeControl_Text(languageCaptions, formName, ctl, fontName, fontGDI, CaptionNumber)
         If TypeOf (ctl) Is DevExpress.XtraNavBar.NavBarControl Then
             ctl.Font = New Font(fontName, ctl.Font.Size, ctl.Font.Style, ctl.Font.Unit, fontGDI)
@@ -1728,7 +1728,7 @@ Public Module PosUtilities
             Next
         Else
             For Each subCtl As Control In ctl.Controls
-                ApplyBacicControl_Text(languageCaptions, formName, subCtl, fontName, fontGDI, CaptionNumber)
+                ApplyBasicControl_Text(languageCaptions, formName, subCtl, fontName, fontGDI, CaptionNumber)
             Next
         End If
     End Sub

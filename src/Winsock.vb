@@ -79,16 +79,16 @@ Public Class Winsock
 
 
     Private Sub OnDataReceived(ByVal asyn As IAsyncResult)
-        Dim theSockID As SocketPacket = asyn.AsyncState
+        Dim theSocPkt As SocketPacket = asyn.AsyncState
         Try
-            Dim iRx As Integer = theSockID.thisSocket.EndReceive(asyn)
+            Dim iRx As Integer = theSocPkt.thisSocket.EndReceive(asyn)
             ' The VB bound is the last index, so this holds iRx + 1 chars; only the decoded ones are kept.
             Dim chars As Char() = New [Char](iRx) {}
             Dim d As Decoder = System.Text.Encoding.UTF8.GetDecoder()
-            Dim charLen As Int32 = d.GetChars(theSockID.dataBuffer, 0, iRx, chars, 0)
+            Dim charLen As Int32 = d.GetChars(theSocPkt.dataBuffer, 0, iRx, chars, 0)
             strReceiveData = New [String](chars, 0, charLen)
-            strSenderIP = CType(theSockID.thisSocket.RemoteEndPoint, IPEndPoint).Address.ToString()
-            theSockID.thisSocket.Close()
+            strSenderIP = CType(theSocPkt.thisSocket.RemoteEndPoint, IPEndPoint).Address.ToString()
+            theSocPkt.thisSocket.Close()
             ' Each message gets its own worker, which carries its sender and text to
             ' RunWorkerCompleted. One shared worker may still be busy when the next message comes.
             Dim worker As New System.ComponentModel.BackgroundWorker

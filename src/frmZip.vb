@@ -133,14 +133,14 @@ Partial Friend Class frmZip
                 Dim fastZipEvent As New ICSharpCode.SharpZipLib.Zip.FastZipEvents
                 fastZipEvent.ProcessFile = AddressOf Me.ProcessFile
                 fastZipEvent.FileFailure = Sub(source, failure) Throw failure.Exception
-                Dim bzip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
+                Dim objFastZip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
 
-                bzip.CreateEmptyDirectories = True
-                bzip.Password = m_Password
+                objFastZip.CreateEmptyDirectories = True
+                objFastZip.Password = m_Password
                 Try
                     ' The empty directory filter leaves folder selection open; m_fileFilter limits
                     ' the files.
-                    bzip.CreateZip(m_ZipFileName, m_SourceDirectory, m_SubDirectory, m_fileFilter, "")
+                    objFastZip.CreateZip(m_ZipFileName, m_SourceDirectory, m_SubDirectory, m_fileFilter, "")
                     m_Result = True
                     lblStatus.Text = "Compress Succeeded."
                 Catch ex As Exception
@@ -167,11 +167,11 @@ Partial Friend Class frmZip
                 Dim fastZipEvent As New ICSharpCode.SharpZipLib.Zip.FastZipEvents
                 fastZipEvent.ProcessFile = AddressOf Me.ProcessFile
                 fastZipEvent.FileFailure = Sub(source, failure) Throw failure.Exception
-                Dim bzip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
+                Dim objFastZip As ICSharpCode.SharpZipLib.Zip.FastZip = New ICSharpCode.SharpZipLib.Zip.FastZip(fastZipEvent)
 
-                bzip.CreateEmptyDirectories = True
-                bzip.Password = m_Password
-                    bzip.ExtractZip(m_ZipFileName, m_TargetDirectory, m_fileFilter)
+                objFastZip.CreateEmptyDirectories = True
+                objFastZip.Password = m_Password
+                    objFastZip.ExtractZip(m_ZipFileName, m_TargetDirectory, m_fileFilter)
                     m_Result = True
                     lblStatus.Text = "Extract Succeeded."
                 Catch ex As Exception
