@@ -93,7 +93,7 @@ Public Class Winsock
             ' RunWorkerCompleted. One shared worker may still be busy when the next message comes.
             Dim worker As New System.ComponentModel.BackgroundWorker
             AddHandler worker.DoWork, Sub(sender, e) e.Result = e.Argument
-            AddHandler worker.RunWorkerCompleted, AddressOf wrkBackground_RunWorkerCompleted
+            AddHandler worker.RunWorkerCompleted, AddressOf worker_RunWorkerCompleted
             worker.RunWorkerAsync(New String() {strSenderIP, strReceiveData})
             ' The listener is closed and bound again on the same port, so each accept serves
             ' exactly one message.
@@ -107,9 +107,8 @@ Public Class Winsock
     End Sub
 
     Event ReceiveData(ByVal senderIP As String, ByVal message As String)
-    Private WithEvents wrkBackground As New System.ComponentModel.BackgroundWorker
 
-    Private Sub wrkBackground_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles wrkBackground.RunWorkerCompleted
+    Private Sub worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         ' The pattern escapes the backslash, so it splits on the literal "_/\_" prefix separator.
         ' A message without the separator is passed on whole, and the sender address comes from
         ' the socket rather than the prefix.
